@@ -1,0 +1,127 @@
+Imports System.Web.UI
+Imports System.Web.UI.WebControls
+
+Partial Class ShoppingCart
+    Inherits Page
+
+    Protected Overrides Sub InitializeCulture()
+        LanvoLin.Culture.InitializeCulture()
+    End Sub
+
+#Region "Methods"
+
+    Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
+        Me.Page.Title = Session("ShopName") & " - " & Resources.Resource.Client_ShoppingCart_Basket
+
+        If Not IsPostBack Then
+            UpdateBasket()
+            ' The merge notice is shown once and then the flag is dropped, so a reload does not
+            ' show it again.
+            If Session("isBasketNeedToMerge") = "True" Then
+                lblOrderMerged.Visible = True
+                Session.Remove("isBasketNeedToMerge")
+            End If
+
+            ' The back link is also one-shot and is removed from the session once used.
+            If Session("UserCameFromURL") <> "" Then
+                aBackToCatalog.HRef = Session("UserCameFromURL")
+                aBackToCatalog.Visible = True
+                Session.Remove("UserCameFromURL")
+            End If
+
+        End If
+
+        ' This is attached on every request, postbacks included, because handlers do not survive
+        ' between requests.
+        AddHandler Master.CurrencyChanged, AddressOf OnCurrencyChanged
+    End Sub
+
+    Protected Sub DataListBasket_ItemCommand(ByVal source As Object, ByVal e As System.Web.UI.WebControls.DataListCommandEventArgs)
+        Select Case e.CommandName
+            Case "DeleteItem" 'удаляем товар из корзины
+                ' Leaving right after the delete means the loop never continues over a collection
+                ' it has just changed.
+                For Each row As Basket.BasketRow In CType(Session("Basket"), Basket.BasketDataTable).Rows
+                    If row.ProductID = e.CommandArgument Then
+                        If Session("Customer") IsNot Nothing Then
+                            SQLData.DeleteTempOrder(CType(Session("Customer"), Customer.CustomerRow).ID, row.ProductID)
+                        End If
+
+                        row.Delete()
+                        ' The master page's basket summary is refreshed first, then this page's
+                        ' list.
+                        Master.UpdateBasket()
+                        UpdateBasket()
+                        Exit Sub
+                    End If
+                Next row
+
+            Case "ChangeAmount" 'изменяем количество товара в корзине
+                ' A quantity of "0" removes the product exactly as DeleteItem does, including its
+                ' stored order line.
+                If CType(e.Item.FindControl("txtAmount"), TextBox).Text = "0" Then
+                    For Each row As Basket.BasketRow In CType(Session("Basket"), Basket.BasketDataTable).Rows
+                        If row.ProductID = e.CommandArgument Then
+                            If Session("Customer") IsNot Nothing Then
+                                SQLData.DeleteTempOrder(CType(Session("Customer"), Customer.CustomerRow).ID, row.ProductID)
+                            End If
+
+                            row.Delete()
+                            Master.UpdateBasket()
+                            UpdateBasket()
+                            Exit Sub
+                        End If
+                    Next row
+                Else
+                    Dim amount As Integer = CInt(CType(e.Item.FindControl("txtAmount"), TextBox).Text)
+                    ' A negative quantity is not saved. Rebinding puts the old amount back in the
+                    ' box.
+                    If amount < 0 Then
+                        UpdateBasket()
+                        Exit Sub
+                    End If
+                    For Each row As Basket.BasketRow In CType(Session("Basket"), Basket.BasketDataTable).Rows
+                        If row.ProductID = e.CommandArgument Then
+                            ' The session row is updated first. For a logged-in customer the new
+                            ' amount is then stored as text.
+                            row.Amount = amount
+                            If Session("Customer") IsNot Nothing Then
+                                SQLData.UpdateTempOrder(CType(Session("Customer"), Customer.CustomerRow).ID, row.ProductID, CStr(row.Amount))
+                            End If
+
+                            Master.UpdateBasket()
+                            UpdateBasket()
+                            Exit Sub
+                        End If
+                    Next row
+                End If
+
+        End Select
+    End Sub
+
+    Private Sub OnCurrencyChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+        UpdateBasket()
+    End Sub
+
+#End Region
+
+    Protected Sub lblClearBasket_Click(ByVal sender As Object, ByVal e As EventArgs)
+        ' Stored order lines are removed before the session table is emptied. Without a customer,
+        ' only the session is cleared.
+        For Each row As Basket.BasketRow In Session("Basket")
+            If Session("Customer") IsNot Nothing Then
+                SQLData.DeleteTempOrder(CType(Session("Customer"), Customer.CustomerRow).ID, row.ProductID)
+            End If
+        Next
+        CType(Session("Basket"), Basket.BasketDataTable).Rows.Clear()
+
+        Master.UpdateBasket()
+
+        UpdateBasket()
+    End Sub
+
+    Protected Sub btnConfirmOrder_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnConfirmOrder.Click
+        Response.Redirect("OrderConfirmation.aspx")
+    End Sub
+
+End Class
