@@ -1,0 +1,15 @@
+Imports Xunit
+
+Public Class TechDemosTests
+    <Fact>
+    Public Sub PriceCheckRefusesBadPriceAndFormatsGoodOne()
+        Dim site As New Site()
+        site.Get("TechDemos/Default2.aspx")
+        site.Post(New Dictionary(Of String, String) From {{"txtPrice", "abc"}}, "Button1")
+        Assert.Contains("* Введите цену", site.Html)
+        Assert.Contains("Validation is faild", site.Html)
+        site.Post(New Dictionary(Of String, String) From {{"txtPrice", "1234"}}, "Button1")
+        Assert.Contains("1,234.00", site.Html)
+        Assert.DoesNotContain("Validation is faild", site.Html)
+    End Sub
+End Class
