@@ -11,7 +11,11 @@ export MONO_IOMAP=all
 
 stop() {
   for p in nginx fastcgi smtp sqlserver; do
-    if [ -f "$RUN/$p.pid" ]; then kill "$(cat "$RUN/$p.pid")" 2>/dev/null || true; rm -f "$RUN/$p.pid"; fi
+    if [ -f "$RUN/$p.pid" ]; then
+      pid=$(cat "$RUN/$p.pid"); kill "$pid" 2>/dev/null || true
+      for _ in $(seq 1 20); do kill -0 "$pid" 2>/dev/null || break; sleep 0.25; done
+      rm -f "$RUN/$p.pid"
+    fi
   done
 }
 wait_port() {

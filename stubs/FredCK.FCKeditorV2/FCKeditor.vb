@@ -1,0 +1,26 @@
+' Stand-in for FredCK.FCKeditorV2.FCKeditor, the rich-text editor (a package no registry serves).
+' Written from the pages that use it (004 Details, 005 SendMessage and AuxCategory, 006 m_AddNewProduct):
+' a multi-line text box whose Value (the HTML text) round-trips through postback. Pages that post HTML
+' back need ValidateRequest="false".
+Imports System.Web.UI.WebControls
+
+Namespace FredCK.FCKeditorV2
+
+    Public Class FCKeditor
+        Inherits TextBox
+
+        Public Sub New()
+            TextMode = TextBoxMode.MultiLine
+        End Sub
+
+        Public Property Value() As String
+            Get
+                Return Text
+            End Get
+            Set(ByVal value As String)
+                Text = value
+            End Set
+        End Property
+    End Class
+
+End Namespace
