@@ -54,7 +54,8 @@ Public Class global_asax
 
     Sub Session_Start(ByVal sender As Object, ByVal e As EventArgs)
 
-        Session.Add("isDebug", True)
+        ' Debug is on only for the debug account (admin.aspx, MasterPage); logout turns it off again.
+        Session.Add("isDebug", False)
         Session.Add("UseLiveCounter", True)
 
         ' These are set before any database work. Each later failure overwrites errMessage, so

@@ -289,6 +289,48 @@ Partial Class OrderConfirmation
     End Sub
 
     ''' <summary>
+    ''' Shows the basket and the order totals in the current currency: goods, order-price discount,
+    ''' shipping (Session("TotalShippingPrice")) and the sum to pay, as the order views show them.
+    ''' </summary>
+    Private Sub UpdateBasket()
+        DataListBasket.DataSource = Session("Basket")
+        DataListBasket.DataBind()
+
+        Dim rate As Decimal = CDec(Session("CurrentCurrencyRate"))
+        Dim code As String = CStr(Session("CurrentCurrencyCode"))
+        Dim total As Decimal = Math.Round(CDec(Session("TotalPriceInteger")) / rate, 2)
+        Dim discount As Decimal = Math.Round(total / 100 * CDec(Session("OrderDiscount")), 2)
+        Dim shipping As Decimal = Math.Round(CDec(Session("TotalShippingPrice")) / rate, 2)
+        lblTotalOrderPrice.Text = Format(total, "##,##0.00") & " " & code
+        lblOrderDiscount.Text = "-" & Format(discount, "##,##0.00") & " " & code & " (" & Session("OrderDiscount") & "%)"
+        lblShippingPrice.Text = "+" & Format(shipping, "##,##0.00") & " " & code
+        lblTotalPrice.Text = Format(total - discount + shipping, "##,##0.00") & " " & code
+    End Sub
+
+    ''' <summary>
+    ''' Fills the summary view (index 4) from the chosen contacts, shipping method and payment type;
+    ''' the shipping cost is kept in Session("TotalShippingPrice") for the order.
+    ''' </summary>
+    Protected Sub btnNextToConfirmation_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+        For Each roCustomerContacts As CustomerContact.CustomerContactRow In CType(Session("CustomerContacts"), CustomerContact.CustomerContactDataTable)
+            If roCustomerContacts.ID = CustomerContacts.SelectedValue Then
+                lblShippingName.Text = EncodeHtml(roCustomerContacts.Name)
+                lblShippingInfo.Text = StringProcessing.ConvertToLinedAddress(roCustomerContacts)
+            End If
+            If roCustomerContacts.ID = CustomerContactsBayers.SelectedValue Then
+                lblBillingName.Text = EncodeHtml(roCustomerContacts.Name)
+                lblBillingInfo.Text = StringProcessing.ConvertToLinedAddress(roCustomerContacts)
+            End If
+        Next
+        lblShippingMethod.Text = ShippingMethod.SelectedItem.Text
+        lblPaymentType.Text = PaymentType.SelectedItem.Text
+
+        Session("TotalShippingPrice") = GetShippingPrice(ShippingMethod.SelectedValue)
+        UpdateBasket()
+        MultiView1.ActiveViewIndex = 4
+    End Sub
+
+    ''' <summary>
     ''' Получить в нужной валюте строку с форматом " - # Руб."
     ''' </summary>
     Private Function GetStringShippingPriceFull(ByVal ModuleID As String) As String
@@ -703,6 +745,12 @@ Partial Class OrderConfirmation
             ' Customer ID plus the exact dateCreate identify the row just inserted.
             .Parameters.AddWithValue("@OrderDate", dateCreate)
             OrderID = .ExecuteScalar()
+            ' Bill.aspx and Bill2.aspx print this order, Bill2 with the buyer's company and INN.
+            Session("OrderID") = OrderID
+            If pnlInfoForBill2.Visible Then
+                Session("bill2_CompanyName") = txtCompnayName.Text
+                Session("bill2_INN") = txtINN.Text
+            End If
 
             ' populating order and orderedcart
             For Each roBasket As Basket.BasketRow In CType(Session("Basket"), Basket.BasketDataTable)

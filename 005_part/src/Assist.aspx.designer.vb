@@ -119,4 +119,16 @@ Partial Public Class Admin_PaymentMethods_Assist
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
     Protected WithEvents btnSave As Global.System.Web.UI.WebControls.Button
+
+    '''<summary>
+    '''Master property.
+    '''</summary>
+    '''<remarks>
+    '''Auto-generated property.
+    '''</remarks>
+    Public Shadows ReadOnly Property Master() As Global.MasterPageAdmin
+        Get
+            Return CType(MyBase.Master, Global.MasterPageAdmin)
+        End Get
+    End Property
 End Class

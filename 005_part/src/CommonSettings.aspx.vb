@@ -77,7 +77,7 @@ Public Class CommonSettings
     End Property
 
     Protected Overrides Sub InitializeCulture()
-        Culture.InitializeCulture()
+        LanvoLin.Culture.InitializeCulture()
     End Sub
 
     Private Sub msgErr(ByVal Clean As Boolean)

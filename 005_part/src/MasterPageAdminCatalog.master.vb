@@ -112,9 +112,8 @@ Partial Class Admin_MasterPageAdminCatalog
     End Function
 
     Private Function SplitPath(ByVal strPath As String) As String
-        ' Drops the last backslash segment. A path with no backslash makes Substring(0, -1) throw
-        ' ArgumentOutOfRangeException.
-        Dim CurrentDirectory As String = strPath.Substring(0, strPath.LastIndexOf("\"))
+        ' Drops the last path segment.
+        Dim CurrentDirectory As String = strPath.Substring(0, strPath.LastIndexOf(System.IO.Path.DirectorySeparatorChar))
         Return CurrentDirectory
     End Function
 
@@ -483,6 +482,7 @@ Partial Class Admin_MasterPageAdminCatalog
                     .CommandText = "[Catalog].[sp_DeleteProduct]"
                     .Parameters.Clear()
                     .Parameters.AddWithValue("@ID", pID)
+                    .ExecuteNonQuery()
                 Next
 
                 ' Deletes in reverse of discovery order. GetCategorySubIDs adds a parent before

@@ -307,7 +307,7 @@ Public Class Admin_m_AddNewProduct
 
     Private Function SplitPath(ByVal strPath As String) As String
         Dim strResult As String
-        Dim u As Integer = strPath.LastIndexOf("\")
+        Dim u As Integer = strPath.LastIndexOf(System.IO.Path.DirectorySeparatorChar)
         strResult = strPath.Substring(0, u)
         Return strResult
     End Function
@@ -1751,7 +1751,7 @@ Public Class Admin_m_AddNewProduct
     End Sub
 
     Protected Sub DetailsView1_ItemInserting(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.DetailsViewInsertEventArgs) Handles DetailsView1.ItemInserting
-        Dim sberrors As New Text.StringBuilder()
+        Dim sberrors As New System.Text.StringBuilder()
         If e.Values("Price") Is Nothing Then
             sberrors.Append(Resources.Resource.Admin_m_Product_NoPrice + " <br/>")
         Else

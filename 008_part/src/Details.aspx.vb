@@ -55,9 +55,8 @@ Public Class AdminDetails
 
     Private Function SplitPath(ByVal strPath As String) As String
         Dim tmp As String
-        ' Keeps everything before the last backslash, so "C:\site\Admin" becomes "C:\site". A path
-        ' with no backslash makes LastIndexOf return -1, and Substring then throws.
-        tmp = strPath.Substring(0, strPath.LastIndexOf("\"))
+        ' Keeps everything before the last separator, so "C:\site\Admin" becomes "C:\site".
+        tmp = strPath.Substring(0, strPath.LastIndexOf(System.IO.Path.DirectorySeparatorChar))
         Return (tmp)
     End Function
 
@@ -176,8 +175,8 @@ Public Class AdminDetails
                 Else
                     workRow.Description = CStr(dbRes("Description"))
                 End If
-                If File.Exists(SplitPath(MapPath(TemplateSourceDirectory)) & "../products_pictures/" & workRow.ID & "_xsmall.jpg") Then
-                    imgBitmap = New Bitmap(SplitPath(MapPath(TemplateSourceDirectory)) & "../products_pictures/" & workRow.ID & "_xsmall.jpg")
+                If File.Exists(SplitPath(MapPath(TemplateSourceDirectory)) & "/products_pictures/" & workRow.ID & "_xsmall.jpg") Then
+                    imgBitmap = New Bitmap(SplitPath(MapPath(TemplateSourceDirectory)) & "/products_pictures/" & workRow.ID & "_xsmall.jpg")
                     workRow.Height = imgBitmap.Height
                     workRow.Width = imgBitmap.Width
                     ' The field starts as True for each request, so only the first thumbnail found

@@ -103,6 +103,26 @@ Partial Class ShoppingCart
         UpdateBasket()
     End Sub
 
+    ''' <summary>
+    ''' Shows the basket lines, or the empty notice, and the totals in the current currency: goods,
+    ''' order-price discount and the sum.
+    ''' </summary>
+    Private Sub UpdateBasket()
+        Dim basket As Basket.BasketDataTable = CType(Session("Basket"), Basket.BasketDataTable)
+        DataListBasket.DataSource = basket
+        DataListBasket.DataBind()
+        lblEmpty.Visible = basket.Rows.Count = 0
+        pnlSummary.Visible = Not lblEmpty.Visible
+        PanelGoNext1.Visible = Not lblEmpty.Visible
+
+        Dim code As String = CStr(Session("CurrentCurrencyCode"))
+        Dim total As Decimal = Math.Round(CDec(Session("TotalPriceInteger")) / CDec(Session("CurrentCurrencyRate")), 2)
+        Dim discount As Decimal = Math.Round(total / 100 * CDec(Session("OrderDiscount")), 2)
+        lblTotalOrderPrice.Text = Format(total, "##,##0.00") & " " & code
+        lblOrderDiscount.Text = "-" & Format(discount, "##,##0.00") & " " & code & " (" & Session("OrderDiscount") & "%)"
+        lblTotalPrice.Text = Format(total - discount, "##,##0.00") & " " & code
+    End Sub
+
 #End Region
 
     Protected Sub lblClearBasket_Click(ByVal sender As Object, ByVal e As EventArgs)

@@ -200,6 +200,44 @@ Partial Public Class MasterPage
         End Try
     End Function
 
+    ''' <summary>
+    ''' Prices the basket lines for the customer's price list and group, keeps the session totals
+    ''' (in the base currency; TotalPrice in the current currency) and the order-price discount, and
+    ''' shows the item count and sum in the mini basket.
+    ''' </summary>
+    Public Sub UpdateBasket()
+        Dim count As Integer, sum As Decimal, weight As Decimal, shipping As Decimal
+        For Each row As Basket.BasketRow In CType(Session("Basket"), Basket.BasketDataTable)
+            row.Price = GetOfferPrice(row.ProductID)
+            count += row.Amount
+            sum += row.Price * row.Amount
+            weight += row.Weight * row.Amount
+            shipping += row.ShippingPrice * row.Amount
+        Next
+
+        ' The discount of the highest price range the sum reaches.
+        Dim discount As Decimal, range As Decimal = -1
+        If Session("OrderPriceDiscount") IsNot Nothing Then
+            For Each d As OrderPriceDiscount.OrderPriceDiscountRow In CType(Session("OrderPriceDiscount"), OrderPriceDiscount.OrderPriceDiscountDataTable)
+                If sum >= d.PriceRange AndAlso d.PriceRange > range Then
+                    range = d.PriceRange
+                    discount = d.PercentDiscount
+                End If
+            Next
+        End If
+
+        Session("TotalPriceInteger") = sum
+        Session("TotalPrice") = Math.Round(sum / CDec(Session("CurrentCurrencyRate")), 2)
+        Session("TotalShippingWeight") = weight
+        Session("TotalOrderWeight") = weight
+        Session("TotalShippingPricebyProducts") = shipping
+        Session("OrderDiscount") = discount
+
+        lblItemsOrdered.Text = CStr(count)
+        lblTotalPrice.Text = Format(Session("TotalPrice"), "##,##0.00") & " " & Session("CurrentCurrencyCode")
+        UpdatePanelMiniBasket.Update()
+    End Sub
+
     '------------------------------------------------------------------------------------------------------------------
     '       Устанавливает значение валюты когда она меняеться из выпадающего списка
     '------------------------------------------------------------------------------------------------------------------

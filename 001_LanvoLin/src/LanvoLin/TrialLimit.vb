@@ -14,7 +14,7 @@ Public Class TrialLimit
         Dim result = 0
 
         Try
-            dbConnection = New SqlConnection(Configuration.ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
+            dbConnection = New SqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
             With dbCommand
                 .Connection = dbConnection
                 .CommandText = strSql

@@ -1,0 +1,1 @@
+<%@ Control Language="C#" AutoEventWireup="false" Inherits="UserControls_SiteNavigation, 012_part" %>
