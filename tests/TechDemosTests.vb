@@ -12,4 +12,12 @@ Public Class TechDemosTests
         Assert.Contains("1,234.00", site.Html)
         Assert.DoesNotContain("Validation is faild", site.Html)
     End Sub
+
+    <Fact>
+    Public Sub LicenceDisplayShowsTheLicenceServersRefusal()
+        Dim site As New Site()
+        site.Get("TechDemos/lic.aspx")
+        site.Post(New Dictionary(Of String, String), "Button1")
+        Assert.Matches("<span id=""Label1"">False</span>", site.Html)
+    End Sub
 End Class

@@ -9,13 +9,12 @@ Public Class Secure
     ''' </summary>
     Public Shared Function GetLicense() As Boolean
         Dim code As String = SQLData.ReadSettings("VAcurrent")
-        If String.IsNullOrEmpty(code) Then Return False
 
         Dim con As New SqlClient.SqlConnection(ConfigurationManager.ConnectionStrings("AcConnectionString").ConnectionString)
         Try
             Dim cmd As New SqlClient.SqlCommand("[dbo].[sp_GetisActiveByActivateCode]", con)
             cmd.CommandType = CommandType.StoredProcedure
-            cmd.Parameters.AddWithValue("@ActivateCode", code)
+            cmd.Parameters.AddWithValue("@ActivateCode", If(code, ""))
             con.Open()
             Return CType(cmd.ExecuteScalar(), Boolean)
         Catch ex As Exception
