@@ -15,7 +15,7 @@ Partial Class Details
 
     Private Function SplitPath(ByVal strPath As String) As String
         Dim strTmp As String
-        strTmp = strPath.Substring(0, strPath.LastIndexOf("\"))
+        strTmp = strPath.Substring(0, strPath.LastIndexOf(IO.Path.DirectorySeparatorChar))
         SplitPath = strTmp
     End Function
 

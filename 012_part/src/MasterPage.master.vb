@@ -462,6 +462,7 @@ Partial Public Class MasterPage
             Else
                 'authorization was failed
                 Secure.AddUserLog(Login, False, False)
+                UpdateLogInPanel(customerRow)
                 Exit Sub
             End If
 
@@ -484,7 +485,6 @@ Partial Public Class MasterPage
                 Session.Remove("RegirectOnOrderconfirm_step2")
                 Page.Response.Redirect("OrderConfirmation.aspx", True)
             ElseIf Session("isBasketNeedToMerge") = "True" Then
-                Session.Remove("isBasketNeedToMerge")
                 Page.Response.Redirect("ShoppingCart.aspx", True)
             End If
         End If

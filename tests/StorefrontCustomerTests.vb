@@ -1,0 +1,457 @@
+Imports System.IO
+Imports System.Text
+Imports System.Text.RegularExpressions
+Imports Xunit
+
+''' <summary>
+''' The storefront's customer and buying jobs through the running site: basket, registration, login and
+''' logout, my account, checkout, payment form, bills, newsletter, feedback, product discussion and question.
+''' Mail is read from the start command's SMTP log. Orders a test places are removed after it, so the
+''' trial's order allowance is left for later runs.
+''' </summary>
+Public Class StorefrontCustomerTests
+    Private Const Mouse As String = "IDP0000006"    ' 600 rub., 0.1 kg
+    Private Const Laptop As String = "IDP0000001"   ' 45,000 rub., 2.1 kg
+
+    ' Basket (job 7)
+
+    <Fact>
+    Public Sub BasketAddChangeAndRemoveLines()
+        Dim site As New Site()
+        site.Get("Design1/Catalog.aspx?CategoryID=ID10000003")
+        site.Post(New Dictionary(Of String, String), eventTarget:=Target(site, "lbtnAdd"))
+        Assert.EndsWith("ShoppingCart.aspx", site.Url.AbsolutePath)
+        Assert.Contains("USB mouse", site.Html)
+        Assert.Matches("id=""[^""]*aBackToCatalog""[^>]*href=""[^""]*Catalog.aspx\?CategoryID=ID10000003", site.Html)
+        Assert.Contains("600.00 rub.", Label(site, "lblTotalOrderPrice"))
+
+        site.Post(New Dictionary(Of String, String) From {{"txtAmount", "3"}}, eventTarget:=Target(site, "llbChangeAmount"))
+        Assert.Contains("1,800.00 rub.", Label(site, "lblTotalOrderPrice"))
+        Assert.Equal("3", Label(site, "lblItemsOrdered"))
+
+        site.Post(New Dictionary(Of String, String) From {{"txtAmount", "-2"}}, eventTarget:=Target(site, "llbChangeAmount"))
+        Assert.Equal("3", Label(site, "lblItemsOrdered"))
+
+        site.Post(New Dictionary(Of String, String) From {{"txtAmount", "3"}}, eventTarget:=Target(site, "llbDeleteItem"))
+        Assert.DoesNotContain("USB mouse", site.Html)
+        Assert.Equal("0", Label(site, "lblItemsOrdered"))
+
+        AddToBasket(site, Mouse)
+        site.Get("Design1/ShoppingCart.aspx")
+        site.Post(New Dictionary(Of String, String) From {{"txtAmount", "0"}}, eventTarget:=Target(site, "llbChangeAmount"))
+        Assert.DoesNotContain("USB mouse", site.Html)
+
+        AddToBasket(site, Mouse)
+        AddToBasket(site, Laptop)
+        site.Get("Design1/ShoppingCart.aspx")
+        Assert.Contains("45,600.00 rub.", Label(site, "lblTotalOrderPrice"))
+        site.Post(New Dictionary(Of String, String), eventTarget:=Target(site, "lblClearBasket"))
+        Assert.Equal("0", Label(site, "lblItemsOrdered"))
+    End Sub
+
+    <Fact>
+    Public Sub BasketIsKeptForCustomerAndMergedAtLogin()
+        Dim login = Register(New Site())
+        Dim first As New Site()
+        SignIn(first, login, "secret1")
+        AddToBasket(first, Laptop)
+        Dim id = CustomerID(login)
+        Assert.Equal(1, CInt(Db.Scalar("SELECT Quantity FROM [Order].[TempOrder] WHERE CustomerID = @p0 AND ProductID = @p1", id, Laptop)))
+
+        Dim second As New Site()
+        AddToBasket(second, Mouse)
+        SignIn(second, login, "secret1")
+        Assert.EndsWith("ShoppingCart.aspx", second.Url.AbsolutePath)
+        Assert.Contains("USB mouse", second.Html)
+        Assert.Contains("Laptop 14", second.Html)
+        Assert.Contains("merged", Label(second, "lblOrderMerged"))
+        Assert.Equal(1, CInt(Db.Scalar("SELECT Quantity FROM [Order].[TempOrder] WHERE CustomerID = @p0 AND ProductID = @p1", id, Mouse)))
+    End Sub
+
+    ' Registration, login and logout (job 8)
+
+    <Fact>
+    Public Sub RegistrationStoresCustomerMailsHimAndSignsHimIn()
+        Dim site As New Site()
+        Dim login = Register(site)
+        Assert.Contains("Hello Tester Anna", Label(site, "lblHelloUser"))
+        Assert.Equal("anna@example.com", CStr(Db.Scalar("SELECT Email FROM [Customers].[Customer] WHERE Login = @p0", login)))
+        Dim sent = Mails().Where(Function(m) m.Body.Contains("Login: " & login)).ToList()
+        Assert.Contains(sent, Function(m) m.To = "anna@example.com" AndAlso m.Body.Contains("Password: secret1"))
+        Assert.Contains(sent, Function(m) m.To = "shop@localhost")
+    End Sub
+
+    <Fact>
+    Public Sub RegistrationRefusesMismatchedPasswordAndTakenLogin()
+        Dim site As New Site()
+        site.Get("Design1/Registration.aspx")
+        site.Post(RegistrationFields("x" & Unique(), "secret1", "secret2"), "btnRegister")
+        Assert.Contains("Password diffrent", Label(site, "lblError"))
+
+        site.Post(RegistrationFields("admin", "secret1", "secret1"), "btnRegister")
+        Assert.Contains("Login is busy", Label(site, "lblError"))
+        Assert.Equal(1, CInt(Db.Scalar("SELECT COUNT(*) FROM [Customers].[Customer] WHERE Login = @p0", "admin")))
+    End Sub
+
+    <Fact>
+    Public Sub LoginRefusesWrongPasswordRemembersCustomerAndLogsOut()
+        Dim login = Register(New Site())
+        Dim site As New Site()
+        site.Get("Design1/Feedback.aspx")
+        site.Post(New Dictionary(Of String, String) From {{"ctl00$txtLogin", ""}, {"ctl00$txtPassword", ""}}, "ctl00$btnLogin")
+        Assert.Matches("id=""[^""]*lblRequeriedLogin""[^>]*>\*<", site.Html)
+        site.Post(New Dictionary(Of String, String) From {{"ctl00$txtLogin", login}, {"ctl00$txtPassword", "wrong"}}, "ctl00$btnLogin")
+        Assert.Contains("Wrong password", Label(site, "lblWrongPassword"))
+        Assert.Empty(Label(site, "lblHelloUser"))
+
+        SignIn(site, login, "secret1")
+        Assert.Contains("Hello Tester Anna", Label(site, "lblHelloUser"))
+
+        ' The remember-me cookie (login and password hash) signs a new visitor in on his first page.
+        Dim hash = CStr(Db.Scalar("SELECT Password FROM [Customers].[Customer] WHERE Login = @p0", login))
+        Using client As New Net.Http.HttpClient()
+            client.DefaultRequestHeaders.Add("Cookie", "ShopCustomer=cUserName=" & login & "&cUserPWD=" & hash & "&cUserAdmin=0")
+            Assert.Contains("Hello Tester Anna", client.GetStringAsync(Site.Root & "Design1/Feedback.aspx").Result)
+        End Using
+
+        site.Post(New Dictionary(Of String, String), eventTarget:=Target(site, "btnSignOut"))
+        site.Get("Design1/Feedback.aspx")
+        Assert.Empty(Label(site, "lblHelloUser"))
+        Assert.Contains("btnLogin", site.Html)
+    End Sub
+
+    ' My account (job 9)
+
+    <Fact>
+    Public Sub MyAccountEditsDataPasswordAndContacts()
+        Dim site As New Site()
+        Dim login = Register(site)
+        site.Get("Design1/MyAccount.aspx")
+        Assert.Contains(login, Label(site, "lblLogin"))
+        site.Post(New Dictionary(Of String, String) From {{"txtFirstName", "Maria"}, {"txtLastName", "Tester"}, {"txtContacts", ""}, {"ContentPlaceHolder1$txtEmail", "maria@example.com"}}, "btnChangeCommonInfo")
+        Assert.Equal("Maria", CStr(Db.Scalar("SELECT FirstName FROM [Customers].[Customer] WHERE Login = @p0", login)))
+        Assert.Contains("Hello Tester Maria", Label(site, "lblHelloUser"))
+
+        AddContact(site)
+        Assert.Contains("Lenina 1", site.Html)
+        Assert.Equal(CStr(Db.Scalar("SELECT ID FROM [Customers].[CustomerContact] WHERE CustomerID = @p0", CustomerID(login))),
+                     CStr(Db.Scalar("SELECT BaseContact FROM [Customers].[Customer] WHERE Login = @p0", login)))
+
+        site.Get("Design1/MyAccount.aspx")
+        site.Post(New Dictionary(Of String, String), eventTarget:=Target(site, "llbChangePassword"))
+        site.Post(PasswordFields("wrong", "newpass1", "newpass1"), "btnChangePassword")
+        Assert.Contains("Wrong old password", Label(site, "lblMessageChangePassword"))
+        site.Post(PasswordFields("secret1", "newpass1", "newpass2"), "btnChangePassword")
+        Assert.Contains("Password diffrent", Label(site, "lblMessageChangePassword"))
+        site.Post(PasswordFields("secret1", "newpass1", "newpass1"), "btnChangePassword")
+        Assert.Contains("Password saved", Label(site, "lblMessageChangePassword"))
+
+        Dim again As New Site()
+        SignIn(again, login, "newpass1")
+        Assert.Contains("Hello Tester Maria", Label(again, "lblHelloUser"))
+    End Sub
+
+    ' Checkout and order history (jobs 10 and 9)
+
+    <Fact>
+    Public Sub CheckoutStoresOrderWithShippingAndDiscountMailsItAndEmptiesBasket()
+        Dim site As New Site()
+        Dim login = Register(site)
+        AddContact(site)
+        AddToBasket(site, Laptop, "2")
+        site.Get("Design1/OrderConfirmation.aspx")
+        site.Post(New Dictionary(Of String, String), "btnNextToShippingMethod")
+        Assert.Contains("Courier</b>  - 300.00 rub.", site.Html)
+        Assert.Contains("Post</b>  - 210.00 rub.", site.Html)
+        Dim orderID = PlaceOrder(site, login, "3", "Cash on delivery")
+        Try
+            Assert.Equal(90000D, CDec(Db.Scalar("SELECT [Sum] FROM [Order].[Order] WHERE OrderID = @p0", orderID)))
+            Assert.Equal(210D, CDec(Db.Scalar("SELECT ShippingCost FROM [Order].[Order] WHERE OrderID = @p0", orderID)))
+            Assert.Equal(3D, CDec(Db.Scalar("SELECT OrderDiscount FROM [Order].[Order] WHERE OrderID = @p0", orderID)))
+            Assert.Equal("Post", CStr(Db.Scalar("SELECT ShippingMethod FROM [Order].[Order] WHERE OrderID = @p0", orderID)))
+            Assert.Equal(2, CInt(Db.Scalar("SELECT Quantity FROM [Order].[OrderedCart] WHERE OrderID = @p0", orderID)))
+            Assert.Equal(0, CInt(Db.Scalar("SELECT COUNT(*) FROM [Order].[TempOrder] WHERE CustomerID = @p0", CustomerID(login))))
+            Assert.Equal("0", Label(site, "lblItemsOrdered"))
+            Dim sent = Mails().Where(Function(m) m.Subject.EndsWith(" " & orderID)).ToList()
+            Assert.Contains(sent, Function(m) m.To.Contains("anna@example.com") AndAlso m.Body.Contains("Laptop 14"))
+            Assert.Contains(sent, Function(m) m.To.Contains("shop@localhost"))
+
+            site.Get("Design1/MyAccount.aspx?View=orderhistory")
+            site.Post(New Dictionary(Of String, String), eventTarget:=Target(site, "llbShowOrderDetails"))
+            Assert.Contains(CStr(orderID), Label(site, "lblOrderID"))
+            Assert.Contains("Laptop 14", site.Html)
+            Assert.Contains("-2,700.00 rub. (3", Label(site, "lblOrderDiscount"))
+            Assert.Equal("+210.00 rub.", Label(site, "lblShippingPrice"))
+            Assert.Equal("87,510.00 rub.", Label(site, "lblTotalPrice"))
+        Finally
+            DeleteOrder(orderID)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub CheckoutIsRefusedOverTheTrialOrderLimit()
+        Dim site As New Site()
+        Register(site)
+        AddContact(site)
+        AddToBasket(site, Mouse)
+        Dim filler As New List(Of Integer)
+        Try
+            While CInt(Db.Scalar("SELECT COUNT(*) FROM [Order].[Order] WHERE OrderDate > '2009-02-01'")) < 10
+                filler.Add(CInt(Db.Scalar("INSERT INTO [Order].[Order] (CustomerID, OrderDate, [Sum]) VALUES (0, GETDATE(), 0); SELECT SCOPE_IDENTITY()")))
+            End While
+            Dim before = CInt(Db.Scalar("SELECT COUNT(*) FROM [Order].[Order]"))
+            site.Get("Design1/OrderConfirmation.aspx")
+            site.Post(New Dictionary(Of String, String), "btnNextToShippingMethod")
+            site.Post(New Dictionary(Of String, String) From {{"ShippingMethod", "1"}}, "btnNextToPaymentType")
+            site.Post(New Dictionary(Of String, String) From {{"PaymentType", "Cash on delivery"}}, "btnNextToConfirmation")
+            site.Post(New Dictionary(Of String, String), "btnConfirm")
+            Assert.Contains("полную версию", Label(site, "lblInfo"))
+            Assert.Equal(before, CInt(Db.Scalar("SELECT COUNT(*) FROM [Order].[Order]")))
+        Finally
+            filler.ForEach(AddressOf DeleteOrder)
+        End Try
+    End Sub
+
+    ' Payment form and bills (job 11)
+
+    <Fact>
+    Public Sub PaymentFormCarriesOrderSumAndID()
+        Dim site As New Site()
+        Dim login = Register(site)
+        AddContact(site)
+        AddToBasket(site, Mouse)
+        Dim orderID = PlaceOrder(site, login, "1", "PayPal")
+        Try
+            Assert.EndsWith("GoToPayment.aspx", site.Url.AbsolutePath)
+            Assert.Contains("action='https://www.paypal.com/cgi-bin/webscr'", site.Html)
+            Assert.Contains("value=""Order #" & orderID & """", site.Html)
+            Assert.Matches("name=amount value=600(\.00)?>", site.Html)
+            Assert.Contains("Buy from PayPal", site.Html)
+            site.Get("Design1/GoToPayment.aspx")
+            Assert.DoesNotContain("paypal.com", site.Html)
+        Finally
+            DeleteOrder(orderID)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub BillsPrintTheOrderForPayer()
+        Dim site As New Site()
+        Dim login = Register(site)
+        AddContact(site)
+        AddToBasket(site, Mouse)
+        Dim orderID = PlaceOrder(site, login, "2", "Invoice", {{"txtCompnayName", "Horns and Hooves"}, {"txtINN", "7701234567"}})
+        Try
+            site.Get("Design1/Bill2.aspx")
+            Assert.Equal(CStr(orderID), Label(site, "lblOrderID"))
+            Assert.Equal("Horns and Hooves", Label(site, "lblBayerCompany"))
+            Assert.Equal("7701234567", Label(site, "lblBayerINN"))
+            Assert.Equal("900.00 rub.", Label(site, "lblTotalPriceToPay"))
+            Assert.Equal("Demo Bank", Label(site, "lblBank"))
+
+            site.Get("Design1/Bill.aspx")
+            Assert.Equal(CStr(orderID), Label(site, "lblOrderID"))
+            Assert.Contains("Anna Tester", Label(site, "lblcustomer"))
+            Assert.Equal("600.00 rub.", Label(site, "lblsum"))
+            Assert.Equal("044500001", Label(site, "lblBIK"))
+        Finally
+            DeleteOrder(orderID)
+        End Try
+    End Sub
+
+    ' Newsletter (job 14)
+
+    <Fact>
+    Public Sub SubscribeActivateAndUnsubscribeWithReason()
+        Dim email = Unique() & "@example.com"
+        Dim site As New Site()
+        site.Get("Design1/Subscribe.aspx")
+        site.Post(New Dictionary(Of String, String) From {{"ContentPlaceHolder1$txtEmail", "not-an-address"}}, "btnSubscribe")
+        Assert.Equal(0, CInt(Db.Scalar("SELECT COUNT(*) FROM [dbo].[Subscribe] WHERE Email = @p0", "not-an-address")))
+
+        site.Post(New Dictionary(Of String, String) From {{"ContentPlaceHolder1$txtEmail", email}}, "btnSubscribe")
+        Assert.Contains("Reg success", Label(site, "lblInfo"))
+        Dim code = Regex.Match(Mails().Last(Function(m) m.To.Contains(email)).Body, "Subscribe\.aspx\?ID=(\d+)").Groups(1).Value
+        site.Get("Design1/Subscribe.aspx?ID=" & code)
+        Assert.Equal("Activated", Label(site, "lblActivated"))
+        Assert.True(CBool(Db.Scalar("SELECT [Enable] FROM [dbo].[Subscribe] WHERE Email = @p0", email)))
+
+        site.Get("Design1/Subscribe.aspx?EmailToSubscribe=" & email)
+        Assert.Contains("Email already reg", Label(site, "lblError"))
+
+        site.Get("Design1/SubscribeDeactivate.aspx")
+        site.Post(New Dictionary(Of String, String) From {{"txtEmailAdress", email}, {"txtDeactivateReason", "Too many letters " & email}}, "btnDeactivate")
+        Assert.Contains("Email sent", Label(site, "lblDeactivateReason"))
+        Assert.Equal(1, CInt(Db.Scalar("SELECT COUNT(*) FROM [dbo].[SubscribeDeactivateReason] WHERE MessageText LIKE @p0", "%" & email)))
+        code = Regex.Match(Mails().Last(Function(m) m.To.Contains(email)).Body, "SubscribeDeactivate\.aspx\?ID=(\d+)").Groups(1).Value
+        site.Get("Design1/SubscribeDeactivate.aspx?ID=" & code)
+        Assert.Equal("Activated", Label(site, "lblUnregSubscribeResult"))
+        Assert.Equal(0, CInt(Db.Scalar("SELECT COUNT(*) FROM [dbo].[Subscribe] WHERE Email = @p0", email)))
+    End Sub
+
+    ' Feedback (job 15)
+
+    <Fact>
+    Public Sub FeedbackIsMailedToShopAndNeedsItsFields()
+        Dim subject = "Question " & Unique()
+        Dim site As New Site()
+        site.Get("Design1/Feedback.aspx")
+        site.Post(FeedbackFields("", subject), "btnSend")
+        Assert.Contains("btnSend", site.Html)
+        Assert.DoesNotContain(Mails(), Function(m) m.Subject.StartsWith(subject))
+
+        site.Post(FeedbackFields("Anna", subject), "btnSend")
+        Assert.Contains("Message sent", Label(site, "lblMessage"))
+        Dim mail = Mails().Last(Function(m) m.Subject.StartsWith(subject))
+        Assert.Contains("shop@localhost", mail.To)
+        Assert.Contains("Where is my parcel?", mail.Body)
+    End Sub
+
+    ' Product discussion and question (job 5)
+
+    <Fact>
+    Public Sub DiscussionPostNeedsTheFormCheckCodeAndIsMailed()
+        Dim text = "Good mouse " & Unique()
+        Dim site As New Site()
+        site.Get("Design1/Details.aspx?ProductID=" & Mouse & "&View=discuss")
+        site.Post(New Dictionary(Of String, String) From {{"txtPOSTName", "Anna"}, {"txtPOSTText", text}, {"txtValid1", "1"}}, "btnPOSTSend")
+        Assert.Contains("Wrong code", Label(site, "LabelValid_ask"))
+        Assert.Equal(0, CInt(Db.Scalar("SELECT COUNT(*) FROM [Catalog].[ProductDiscussion] WHERE [Text] = @p0", text)))
+
+        site.Post(New Dictionary(Of String, String) From {{"txtPOSTName", "Anna"}, {"txtPOSTText", text}, {"txtValid1", Label(site, "ValidShield1")}}, "btnPOSTSend")
+        Assert.Equal(1, CInt(Db.Scalar("SELECT COUNT(*) FROM [Catalog].[ProductDiscussion] WHERE [Text] = @p0 AND ProductID = @p1", text, Mouse)))
+        Assert.Contains(text, site.Html)
+        Assert.Contains(Mails(), Function(m) m.To.Contains("shop@localhost") AndAlso m.Body.Contains(text))
+    End Sub
+
+    <Fact>
+    Public Sub ProductQuestionNeedsItsFieldsAndIsMailed()
+        Dim text = "Is it wireless? " & Unique()
+        Dim site As New Site()
+        site.Get("Design1/Details.aspx?ProductID=" & Mouse & "&View=question")
+        site.Post(New Dictionary(Of String, String) From {{"txtQuesName", ""}, {"txtQuesEmail", "anna@example.com"}, {"txtQuesText", text}, {"txtValid_question", Label(site, "ValidShield_Question")}}, "Button1")
+        Assert.Contains("Button1", site.Html)
+        Assert.DoesNotContain(Mails(), Function(m) m.Body.Contains(text))
+
+        site.Post(New Dictionary(Of String, String) From {{"txtQuesName", "Anna"}, {"txtQuesEmail", "anna@example.com"}, {"txtQuesText", text}, {"txtValid_question", Label(site, "ValidShield_Question")}}, "Button1")
+        Assert.Contains("Your question has been sent", site.Html)
+        Assert.Contains(Mails(), Function(m) m.To.Contains("shop@localhost") AndAlso m.Body.Contains(text) AndAlso m.Body.Contains("anna@example.com"))
+    End Sub
+
+    ' Steps the jobs share
+
+    Private Shared Function Unique() As String
+        Return "t" & Guid.NewGuid().ToString("N").Substring(0, 10)
+    End Function
+
+    Private Shared Function RegistrationFields(login As String, password As String, again As String) As Dictionary(Of String, String)
+        Return New Dictionary(Of String, String) From {{"txtLogin", login}, {"txtPassword", password}, {"txtPasswordAgain", again},
+            {"txtFirstName", "Anna"}, {"txtLastName", "Tester"}, {"ContentPlaceHolder1$txtEmail", "anna@example.com"}}
+    End Function
+
+    ''' <summary>Registers a new customer (password secret1) on the given site, which is then signed in.</summary>
+    Private Shared Function Register(site As Site) As String
+        Dim login = Unique()
+        site.Get("Design1/Registration.aspx")
+        site.Post(RegistrationFields(login, "secret1", "secret1"), "btnRegister")
+        Return login
+    End Function
+
+    Private Shared Sub SignIn(site As Site, login As String, password As String)
+        site.Get("Design1/Feedback.aspx")
+        site.Post(New Dictionary(Of String, String) From {{"ctl00$txtLogin", login}, {"ctl00$txtPassword", password}}, "ctl00$btnLogin")
+    End Sub
+
+    Private Shared Sub AddToBasket(site As Site, productID As String, Optional amount As String = "1")
+        site.Get("Design1/Details.aspx?ProductID=" & productID)
+        Dim button = site.Field("imgbtnAddToBasket")
+        site.Post(New Dictionary(Of String, String) From {{"txtAmount", amount}, {button & ".x", "1"}, {button & ".y", "1"}})
+    End Sub
+
+    Private Shared Sub AddContact(site As Site)
+        site.Get("Design1/MyAccount.aspx?View=addressbook")
+        site.Post(New Dictionary(Of String, String), "btnAddNewContact")
+        site.Post(New Dictionary(Of String, String) From {{"txtContactName", "Anna Tester"}, {"cboCountry", "Russia"}, {"txtContactCity", "Moscow"},
+            {"txtContactAddress", "Lenina 1"}, {"txtContactPhone", "123-45-67"}, {"txtContactEmail", "anna@example.com"}}, "btnAddChangeContact")
+    End Sub
+
+    Private Shared Function PasswordFields(old As String, password As String, again As String) As Dictionary(Of String, String)
+        Return New Dictionary(Of String, String) From {{"txtOldPassword", old}, {"txtNewPassword", password}, {"txtNewPasswordConfirm", again}}
+    End Function
+
+    Private Shared Function FeedbackFields(name As String, subject As String) As Dictionary(Of String, String)
+        Return New Dictionary(Of String, String) From {{"txtSenderName", name}, {"ContentPlaceHolder1$txtEmail", "anna@example.com"}, {"txtSubject", subject}, {"txtMessage", "Where is my parcel?"}}
+    End Function
+
+    ''' <summary>Goes through the checkout from the contact step (the base contact) and confirms; returns the new order's ID.</summary>
+    Private Shared Function PlaceOrder(site As Site, login As String, shippingMethod As String, paymentType As String, Optional extra As String(,) = Nothing) As Integer
+        site.Get("Design1/OrderConfirmation.aspx")
+        site.Post(New Dictionary(Of String, String), "btnNextToShippingMethod")
+        site.Post(New Dictionary(Of String, String) From {{"ShippingMethod", shippingMethod}}, "btnNextToPaymentType")
+        site.Post(New Dictionary(Of String, String) From {{"PaymentType", paymentType}}, "btnNextToConfirmation")
+        Dim fields As New Dictionary(Of String, String)
+        For i = 0 To If(extra Is Nothing, -1, extra.GetLength(0) - 1)
+            fields(extra(i, 0)) = extra(i, 1)
+        Next
+        site.Post(fields, "btnConfirm")
+        Return CInt(Db.Scalar("SELECT MAX(OrderID) FROM [Order].[Order] WHERE CustomerID = @p0", CustomerID(login)))
+    End Function
+
+    Private Shared Function CustomerID(login As String) As Integer
+        Return CInt(Db.Scalar("SELECT ID FROM [Customers].[Customer] WHERE Login = @p0", login))
+    End Function
+
+    Private Shared Sub DeleteOrder(orderID As Integer)
+        Db.Scalar("DELETE FROM [Order].[OrderedCart] WHERE OrderID = @p0; DELETE FROM [Order].[ShoppingCart] WHERE OrderID = @p0; DELETE FROM [Order].[Notification] WHERE OrderID = @p0; DELETE FROM [Order].[Order] WHERE OrderID = @p0", orderID)
+    End Sub
+
+    ''' <summary>The text of the element whose ID ends with the given control ID.</summary>
+    Private Shared Function Label(site As Site, id As String) As String
+        Dim m = Regex.Match(site.Html, "<(\w+)[^>]*\bid=""(?:[^""]*_)?" & id & """[^>]*>(.*?)</\1>", RegexOptions.Singleline)
+        Return If(m.Success, Net.WebUtility.HtmlDecode(m.Groups(2).Value).Trim(), "")
+    End Function
+
+    ''' <summary>The event target of the first link button whose ID ends with the given control ID.</summary>
+    Private Shared Function Target(site As Site, id As String) As String
+        Return Regex.Match(site.Html, "__doPostBack\((?:'|&#39;)([^'&]*\$" & id & ")(?:'|&#39;)").Groups(1).Value
+    End Function
+
+    Private Class Mail
+        Public [To] As String
+        Public Subject As String
+        Public Body As String
+    End Class
+
+    ''' <summary>The mails in the SMTP server's log (run/mail.log), headers and bodies decoded.</summary>
+    Private Shared Function Mails() As List(Of Mail)
+        Dim dir = New DirectoryInfo(AppContext.BaseDirectory)
+        While Not File.Exists(Path.Combine(dir.FullName, "start.sh"))
+            dir = dir.Parent
+        End While
+        Dim log As String
+        Using reader As New StreamReader(New FileStream(Path.Combine(dir.FullName, "run", "mail.log"), FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
+            log = reader.ReadToEnd()
+        End Using
+        Dim result As New List(Of Mail)
+        For Each m As Match In Regex.Matches(log, "-+ MESSAGE FOLLOWS -+\r?\n(.*?)-+ END MESSAGE -+", RegexOptions.Singleline)
+            Dim lines = Regex.Matches(m.Groups(1).Value, "^b(['""])(.*)\1\r?$", RegexOptions.Multiline).Select(Function(l) l.Groups(2).Value).ToList()
+            Dim blank = lines.IndexOf("")
+            Dim headers = String.Join(vbLf, lines.Take(blank))
+            Dim body = String.Join(If(headers.Contains("base64"), "", vbLf), lines.Skip(blank + 1))
+            result.Add(New Mail With {
+                .To = Regex.Match(headers, "^To: (.*)$", RegexOptions.Multiline).Groups(1).Value,
+                .Subject = Decode(Regex.Match(headers, "^Subject: (.*)$", RegexOptions.Multiline).Groups(1).Value),
+                .Body = If(headers.Contains("base64"), Encoding.UTF8.GetString(Convert.FromBase64String(body)), body)})
+        Next
+        Return result
+    End Function
+
+    ''' <summary>Decodes the =?utf-8?Q?...?= and =?utf-8?B?...?= words of a mail header.</summary>
+    Private Shared Function Decode(header As String) As String
+        Return Regex.Replace(header, "=\?utf-8\?([QB])\?(.*?)\?=\s?", Function(w)
+            If w.Groups(1).Value = "B" Then Return Encoding.UTF8.GetString(Convert.FromBase64String(w.Groups(2).Value))
+            Dim bytes = Regex.Replace(w.Groups(2).Value.Replace("_", " "), "=([0-9A-F]{2})", Function(h) ChrW(Convert.ToInt32(h.Groups(1).Value, 16)))
+            Return Encoding.UTF8.GetString(bytes.Select(Function(c) CByte(AscW(c))).ToArray())
+        End Function, RegexOptions.IgnoreCase)
+    End Function
+End Class
