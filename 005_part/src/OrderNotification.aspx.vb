@@ -39,13 +39,13 @@ Partial Public Class OrderNotification
     End Sub
 
     Protected Sub DetailsView1_ItemInserting(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.DetailsViewInsertEventArgs) Handles DetailsView1.ItemInserting
-        ' A blank text box normally arrives as Nothing, so this catches empty input. The keys must
+        ' A blank text box arrives as Nothing or, under Mono, as "", so both count as empty. The keys must
         ' match the bound field names exactly as spelled, "Adress" included. Only the first
         ' missing field is reported.
-        If e.Values("Name") Is Nothing Then
+        If CStr(e.Values("Name")) = "" Then
             msgErr(Resources.Resource.Admin_OrderNotification_NoName)
             e.Cancel = True
-        ElseIf e.Values("Adress") Is Nothing Then
+        ElseIf CStr(e.Values("Adress")) = "" Then
             msgErr(Resources.Resource.Admin_OrderNotification_NoAddress)
             e.Cancel = True
         End If
@@ -53,10 +53,10 @@ Partial Public Class OrderNotification
 
     Protected Sub DetailsView1_ItemUpdating(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.DetailsViewUpdateEventArgs) Handles DetailsView1.ItemUpdating
         ' Same rule as on insert, applied to the edited values.
-        If e.NewValues("Name") Is Nothing Then
+        If CStr(e.NewValues("Name")) = "" Then
             msgErr(Resources.Resource.Admin_OrderNotification_NoName)
             e.Cancel = True
-        ElseIf e.NewValues("Adress") Is Nothing Then
+        ElseIf CStr(e.NewValues("Adress")) = "" Then
             msgErr(Resources.Resource.Admin_OrderNotification_NoAddress)
             e.Cancel = True
         End If

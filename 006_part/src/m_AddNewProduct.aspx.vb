@@ -319,7 +319,7 @@ Public Class Admin_m_AddNewProduct
             ReturnIDString += "0"
         Next
 
-        ReturnIDString += intValue
+        ReturnIDString &= intValue
         Return ReturnIDString
     End Function
 
@@ -1418,7 +1418,7 @@ Public Class Admin_m_AddNewProduct
                     End If
 
                     If File.Exists(SplitPath(MapPath(Me.TemplateSourceDirectory)) + "\products_pictures\" + CStr(e.CommandArgument) + "_small.jpg") Then
-                        File.Delete(SplitPath(MapPath(Me.TemplateSourceDirectory)) + "\products_pictures\" + CStr(e.CommandArgument) + "_small.jpg ")
+                        File.Delete(SplitPath(MapPath(Me.TemplateSourceDirectory)) + "\products_pictures\" + CStr(e.CommandArgument) + "_small.jpg")
                     End If
 
                     If File.Exists(SplitPath(MapPath(Me.TemplateSourceDirectory)) + "\products_pictures\" + CStr(e.CommandArgument) + "_xsmall.jpg") Then
