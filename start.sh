@@ -7,6 +7,7 @@ set -euo pipefail
 cd "$(dirname "$0")"
 ROOT=$(pwd)
 RUN=$ROOT/run
+DATA=${SHOP_DATA:-$RUN/data}   # the databases; test.sh gives a fresh folder of its own
 export MONO_IOMAP=all
 
 stop() {
@@ -35,11 +36,11 @@ fi
 
 [ "${SKIP_BUILD:-}" = 1 ] || dotnet build build.proj -nologo -v q
 stop
-mkdir -p "$RUN/data" web/App_Data
+mkdir -p "$DATA" web/App_Data
 
 SQL=$(ls stubs/SqlServer/bin/*/*/SqlServer.dll 2>/dev/null | head -1 || true)
 if [ -n "$SQL" ]; then
-  nohup dotnet "$SQL" "$RUN/data" 1433 >"$RUN/sqlserver.log" 2>&1 & echo $! >"$RUN/sqlserver.pid"
+  nohup dotnet "$SQL" "$DATA" 1433 >"$RUN/sqlserver.log" 2>&1 & echo $! >"$RUN/sqlserver.pid"
   wait_port 1433
 fi
 
@@ -52,4 +53,4 @@ nginx -c "$RUN/nginx.conf" -p "$RUN"
 for p in 2525 9000 8080; do wait_port $p; done
 
 echo "Storefront: http://127.0.0.1:8080/Design1/Default.aspx"
-echo "Admin:      http://127.0.0.1:8080/admin.aspx"
+echo "Admin:      http://127.0.0.1:8080/Design1/admin.aspx"

@@ -511,7 +511,7 @@ GO
 
 CREATE PROCEDURE [Catalog].[sp_GetProductOfferByID] @ProductID nvarchar(50), @OfferListID int AS BEGIN SET NOCOUNT ON;
 SELECT [Catalog].[Offer].[Amount], [Catalog].[Offer].[Price], [Catalog].[Offer].[Unit], [Catalog].[Offer].[Currency],
-    [Catalog].[Product].[Discount], [Catalog].[Product].[Weight], [Catalog].[Product].[ShippingPrice]
+    [Catalog].[Product].[Discount], [Catalog].[Product].[Weight], [Catalog].[Product].[ShippingPrice], [Catalog].[Product].[ShowRatio]
 FROM [Catalog].[Offer] INNER JOIN [Catalog].[Product] ON [Catalog].[Offer].[ProductID] = [Catalog].[Product].[ID]
 WHERE [Catalog].[Offer].[ProductID] = @ProductID AND [Catalog].[Offer].[OfferListID] = @OfferListID
 END

@@ -26,8 +26,6 @@ INSERT INTO [Settings].[Settings] ([Name], [Value]) VALUES (N'Email_4_orders', N
 INSERT INTO [Settings].[Settings] ([Name], [Value]) VALUES (N'Email_4_ProductDiscuss', N'shop@localhost');
 INSERT INTO [Settings].[Settings] ([Name], [Value]) VALUES (N'Email_4_ProductQuestion', N'shop@localhost');
 INSERT INTO [Settings].[Settings] ([Name], [Value]) VALUES (N'VAcurrent', N'');
--- The debug account (Secure.isGebugAccount, "login:SHA1 of the password"): superadmin / superadmin123.
-INSERT INTO [Settings].[Settings] ([Name], [Value]) VALUES (N'DebugAccount', N'superadmin:B94E7A7707C2622433574AA55DBEA0FBF93A5C1F');
 GO
 
 -- Payment modules: the IDs are the ones the admin pages, Bill.aspx (1) and Bill2.aspx (16) use;

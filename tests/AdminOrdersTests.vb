@@ -7,8 +7,7 @@ Imports Xunit
 
 ''' <summary>
 ''' A customer with a contact and an order placed through the storefront checkout, shared by the tests of
-''' AdminOrdersTests and removed after them; the debug account's setting is added for them when the
-''' database lacks it.
+''' AdminOrdersTests and removed after them; the debug account is named for them.
 ''' </summary>
 Public Class PlacedOrder
     Implements IDisposable
@@ -16,13 +15,9 @@ Public Class PlacedOrder
     Public ReadOnly Login As String = Unique()
     Public ReadOnly CustomerID As Integer
     Public ReadOnly OrderID As Integer
-    Private ReadOnly addedDebugAccount As Boolean
 
     Public Sub New()
-        If CInt(Db.Scalar("SELECT COUNT(*) FROM [Settings].[Settings] WHERE [Name] = 'DebugAccount'")) = 0 Then
-            Db.Scalar("INSERT INTO [Settings].[Settings] ([Name], [Value]) VALUES ('DebugAccount', @p0)", "superadmin:" & Hash("superadmin123"))
-            addedDebugAccount = True
-        End If
+        Db.NameDebugAccount()
         Dim shopper = Register(Login)
         CustomerID = CInt(Db.Scalar("SELECT ID FROM [Customers].[Customer] WHERE Login = @p0", Login))
         OrderID = PlaceOrder(shopper, CustomerID)
@@ -31,7 +26,6 @@ Public Class PlacedOrder
     Public Sub Dispose() Implements IDisposable.Dispose
         DeleteOrder(OrderID)
         DeleteCustomer(CustomerID)
-        If addedDebugAccount Then Db.Scalar("DELETE FROM [Settings].[Settings] WHERE [Name] = 'DebugAccount'")
     End Sub
 
     Public Shared Function Unique() As String

@@ -13,4 +13,12 @@ Public Module Db
             Return command.ExecuteScalar()
         End Using
     End Function
+
+    ''' <summary>Names the debug account (superadmin / superadmin123) in its setting: none ships, and the
+    ''' code keeps the SQL console and the changes that demo mode refuses for it.</summary>
+    Public Sub NameDebugAccount()
+        If CInt(Scalar("SELECT COUNT(*) FROM [Settings].[Settings] WHERE [Name] = 'DebugAccount'")) = 0 Then
+            Scalar("INSERT INTO [Settings].[Settings] ([Name], [Value]) VALUES ('DebugAccount', 'superadmin:B94E7A7707C2622433574AA55DBEA0FBF93A5C1F')")
+        End If
+    End Sub
 End Module
