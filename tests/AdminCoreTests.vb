@@ -109,6 +109,8 @@ Public Class AdminCoreTests
         Dim site = SignIn("admin123")
         site.Get("admin/Currencies.aspx")
         site.Post(New Dictionary(Of String, String), eventTarget:=Target(site, "LinkButton1"))
+        Click(site, "Insert", DetailsFields(site, "", "£", "45", "GBP"))
+        Assert.Equal("No name", Label(site, "Message"))
         Click(site, "Insert", DetailsFields(site, "Pound", "£", "45x", "GBP"))
         Assert.Equal("Not number", Label(site, "Message"))
         Click(site, "Insert", DetailsFields(site, "Pound", "£", "45", "GBPX"))

@@ -21,6 +21,14 @@ Namespace FredCK.FCKeditorV2
                 Text = value
             End Set
         End Property
+
+        ' Written without indentation: Mono's writer would put tabs into the text of the box.
+        Protected Overrides Sub Render(ByVal writer As System.Web.UI.HtmlTextWriter)
+            Dim indent As Integer = writer.Indent
+            writer.Indent = 0
+            MyBase.Render(writer)
+            writer.Indent = indent
+        End Sub
     End Class
 
 End Namespace
