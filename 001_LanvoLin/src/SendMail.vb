@@ -138,7 +138,7 @@ Public Class SendMail
             End With
             sqlConn.Close()
 
-            strBodyMessage = strBodyMessage.Replace("#NAME#", HttpUtility.HtmlEncode(clsParam.Name))
+            strBodyMessage = strMessageText.Replace("#NAME#", HttpUtility.HtmlEncode(clsParam.Name))
 
         Catch exp As Exception
 

@@ -65,15 +65,14 @@ Public Class AuxPage
     End Function
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        If LanvoLin.TrialLimit.isAuxTrialLimitOver() Then
-            msgErr(True)
-            msgErr("Вы не можете добавлять больше страниц. Приобретите полную версию.<br/>")
-        End If
         Try
             ' Key presses in the box are handed to the client script clickButton together with the
             ' go button's client ID.
             txtPageID.Attributes.Add("onkeypress", "return clickButton(event,'" & btnToGoAuxID.ClientID & "')")
             msgErr(True)
+            If LanvoLin.TrialLimit.isAuxTrialLimitOver() Then
+                msgErr("Вы не можете добавлять больше страниц. Приобретите полную версию.<br/>")
+            End If
 
             GridView1.PageSize = clsSettings.GetPageSize()
 
@@ -280,8 +279,10 @@ Public Class AuxPage
 
     Protected Sub DetailsView1_ItemInserting(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.DetailsViewInsertEventArgs) Handles DetailsView1.ItemInserting
         ' Checks run in order and stop at the first failure, so only one message is shown at a
-        ' time.
-        If e.Values("PageName") = "" Then
+        ' time. Once the trial limit is over nothing is added; Page_Load has shown its message.
+        If LanvoLin.TrialLimit.isAuxTrialLimitOver() Then
+            e.Cancel = True
+        ElseIf e.Values("PageName") = "" Then
             msgErr("Введите заголовок страницы")
             e.Cancel = True
         Else
@@ -305,13 +306,13 @@ Public Class AuxPage
     End Sub
 
     Protected Sub DetailsView1_ItemUpdating(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.DetailsViewUpdateEventArgs) Handles DetailsView1.ItemUpdating
-        ' This uses the same order of checks as the insert, but here a missing value is detected
-        ' as Nothing rather than empty text.
-        If e.NewValues("PageName") Is Nothing Then
+        ' This uses the same order of checks as the insert; a missing value and empty text are both
+        ' refused.
+        If e.NewValues("PageName") = "" Then
             msgErr("Введите заголовок страницы")
             e.Cancel = True
         Else
-            If e.NewValues("PageText") Is Nothing Then
+            If e.NewValues("PageText") = "" Then
                 msgErr("Введите текст страницы")
                 e.Cancel = True
             Else

@@ -56,11 +56,11 @@ Partial Class NewsAdmin2
     End Sub
 
     ''' <summary>
-    ''' Returns everything before the last backslash, for example "C:\site\admin" gives "C:\site". A
-    ''' path without a backslash makes Substring throw.
+    ''' Returns everything before the last directory separator, for example "C:\site\admin" gives
+    ''' "C:\site". A path without one makes Substring throw.
     ''' </summary>
     Private Function SplitPath(ByVal strPath As String) As String
-        SplitPath = strPath.Substring(0, strPath.LastIndexOf("\"))
+        SplitPath = strPath.Substring(0, strPath.LastIndexOf(IO.Path.DirectorySeparatorChar))
         Return SplitPath
     End Function
 

@@ -118,7 +118,7 @@ Partial Class Admin_SendMessage
                         Buyer.Name = myReader2("FirstName") & " " & myReader2("LastName")
 
                         Dim mailBody As String = SendMail.BuildMail(Buyer, FCKeditor1.Value)
-                        If (Session("isDebug") = True) Then MsgBox(Resources.Resource.Admin_SendMessage_Whom & myReader2("Email") & Chr(13) & Resources.Resource.Admin_SendMessage_Text1 & mailBody)
+                        If (Session("isDebug") = True) Then MsgBox(Resources.Resource.Admin_SendMessage_Whom & myReader2("Email") & Chr(13) & Resources.Resource.Admin_SendMessage_Text1 & mailBody) Else SendMail.SendMail(myReader2("Email"), txtTitle.Text, mailBody, True, Session("supportSMTPServer"), Session("supportLogin"), Session("supportPassword"), Session("supportEmail"))
                     End While
                     ' This reader must be closed before the next ExecuteReader, because one
                     ' connection allows only one open reader at a time.
@@ -136,7 +136,7 @@ Partial Class Admin_SendMessage
                         Buyer.Name = myReader("Email")
 
                         Dim mailBody As String = SendMail.BuildMail(Buyer, FCKeditor1.Value)
-                        If (Session("isDebug") = True) Then MsgBox(Resources.Resource.Admin_SendMessage_Whom & myReader("Email") & Chr(13) & Resources.Resource.Admin_SendMessage_Text1 & mailBody)
+                        If (Session("isDebug") = True) Then MsgBox(Resources.Resource.Admin_SendMessage_Whom & myReader("Email") & Chr(13) & Resources.Resource.Admin_SendMessage_Text1 & mailBody) Else SendMail.SendMail(myReader("Email"), txtTitle.Text, mailBody, True, Session("supportSMTPServer"), Session("supportLogin"), Session("supportPassword"), Session("supportEmail"))
                     End While
                     myReader.Close()
                 End If
@@ -151,7 +151,7 @@ Partial Class Admin_SendMessage
                         Buyer.Name = myReader2("FirstName") & " " & myReader2("LastName")
 
                         Dim mailBody As String = SendMail.BuildMail(Buyer, FCKeditor1.Value)
-                        If (Session("isDebug") = True) Then MsgBox(Resources.Resource.Admin_SendMessage_Whom & myReader2("Email") & Chr(13) & Resources.Resource.Admin_SendMessage_Text1 & mailBody)
+                        If (Session("isDebug") = True) Then MsgBox(Resources.Resource.Admin_SendMessage_Whom & myReader2("Email") & Chr(13) & Resources.Resource.Admin_SendMessage_Text1 & mailBody) Else SendMail.SendMail(myReader2("Email"), txtTitle.Text, mailBody, True, Session("supportSMTPServer"), Session("supportLogin"), Session("supportPassword"), Session("supportEmail"))
                     End While
                     myReader2.Close()
                 End If
@@ -167,7 +167,7 @@ Partial Class Admin_SendMessage
                         Buyer.Name = myReader("Email")
 
                         Dim mailBody As String = SendMail.BuildMail(Buyer, FCKeditor1.Value)
-                        If (Session("isDebug") = True) Then MsgBox(Resources.Resource.Admin_SendMessage_Whom & myReader("Email") & Chr(13) & Resources.Resource.Admin_SendMessage_Text1 & mailBody)
+                        If (Session("isDebug") = True) Then MsgBox(Resources.Resource.Admin_SendMessage_Whom & myReader("Email") & Chr(13) & Resources.Resource.Admin_SendMessage_Text1 & mailBody) Else SendMail.SendMail(myReader("Email"), txtTitle.Text, mailBody, True, Session("supportSMTPServer"), Session("supportLogin"), Session("supportPassword"), Session("supportEmail"))
                     End While
                     myReader.Close()
 
