@@ -69,7 +69,9 @@ Public Class global_asax
         Session.Add("License", "")
         Session.Add("ShopName", "")
         Session.Add("ShopURL", "")
-        Session.Add("isDemoMode", True)
+        ' Demo mode (the changes the admin pages guard with it refused) is for a public demo of the shop,
+        ' not for the shop's own administrator.
+        Session.Add("isDemoMode", False)
 
         Dim TallalinConnection As New SqlConnection( _
         ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
