@@ -1,6 +1,5 @@
 Imports System.Net
 Imports System.Net.Http
-Imports System.Reflection
 Imports System.Text.RegularExpressions
 Imports Xunit
 
@@ -11,17 +10,6 @@ Public Class AdminCatalogTests
 
     ''' <summary>A 40 x 20 PNG picture, uploaded as a product photo.</summary>
     Private Const Png As String = "iVBORw0KGgoAAAANSUhEUgAAACgAAAAUCAIAAABwJOjsAAAAJElEQVR42mM4YWQ0IIhh1OJRi0ctHrV41OJRi0ctHrV45FgMAAkCqa6SSRDpAAAAAElFTkSuQmCC"
-
-    Private Shared Function Admin() As Site
-        Dim site As New Site()
-        site.Get("Design1/admin.aspx")
-        site.Post(Fields("txtPassword", "admin123"), "btnLogIn")
-        Return site
-    End Function
-
-    Private Shared Function Tag() As String
-        Return Guid.NewGuid().ToString("N").Substring(0, 8)
-    End Function
 
     Private Shared Function Fields(ParamArray pairs() As String) As Dictionary(Of String, String)
         Dim d As New Dictionary(Of String, String)
@@ -66,33 +54,10 @@ Public Class AdminCatalogTests
         Click(site, "lnkDeleteCategory")
     End Sub
 
-    ''' <summary>Posts the page's form with a file in the upload field (Site.Post sends url-encoded forms only).</summary>
-    Private Shared Sub PostFile(site As Site, fileField As String, fileName As String, data As Byte(), button As String)
-        Dim content As New MultipartFormDataContent()
-        For Each m As Match In Regex.Matches(site.Html, "<input[^>]*type=""hidden""[^>]*>")
-            Dim name = Regex.Match(m.Value, "name=""([^""]*)""").Groups(1).Value
-            content.Add(New StringContent(WebUtility.HtmlDecode(Regex.Match(m.Value, "value=""([^""]*)""").Groups(1).Value)), name)
-        Next
-        content.Add(New StringContent("x"), site.Field(button))
-        content.Add(New ByteArrayContent(data), site.Field(fileField), fileName)
-        Dim client = CType(GetType(Site).GetField("client", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(site), HttpClient)
-        Dim response = client.PostAsync(site.Url, content).Result
-        site.Url = response.RequestMessage.RequestUri
-        site.Html = response.Content.ReadAsStringAsync().Result
-    End Sub
-
-    Private Shared Function WebRoot() As String
-        Dim dir = New IO.DirectoryInfo(AppContext.BaseDirectory)
-        While Not IO.Directory.Exists(IO.Path.Combine(dir.FullName, "web", "products_pictures"))
-            dir = dir.Parent
-        End While
-        Return IO.Path.Combine(dir.FullName, "web")
-    End Function
-
     <Fact>
     Public Sub CategoryTreeAddRenameEnableSortAndDelete()
-        Dim site = Admin()
-        Dim t = Tag()
+        Dim site = New Site().SignIn()
+        Dim t = Db.Unique()
         Dim parent = AddCategory(site, "Tools " & t)
         Assert.Matches("^ID1[0-9]{7}$", parent)
         Dim child = AddCategory(site, "Drills " & t, parent)
@@ -124,8 +89,8 @@ Public Class AdminCatalogTests
 
     <Fact>
     Public Sub CategoryWithoutNameOrWithAnExistingNameIsNotAdded()
-        Dim site = Admin()
-        Dim t = Tag()
+        Dim site = New Site().SignIn()
+        Dim t = Db.Unique()
         Dim count = Value("SELECT COUNT([ID2]) FROM [Catalog].[Category]")
         site.Get("admin/m_Category.aspx")
         site.Post(Fields(), "btnNew")
@@ -140,8 +105,8 @@ Public Class AdminCatalogTests
 
     <Fact>
     Public Sub ProductAddWithPriceAndPhotoEditEnableAndDelete()
-        Dim site = Admin()
-        Dim t = Tag()
+        Dim site = New Site().SignIn()
+        Dim t = Db.Unique()
         Dim category = AddCategory(site, "Lamps " & t)
         Dim product = AddProduct(site, category, "Desk lamp " & t, "150")
         Assert.Matches("^IDP[0-9]{7}$", product)
@@ -161,7 +126,7 @@ Public Class AdminCatalogTests
         Assert.Equal("1", Value("SELECT COUNT([ID]) FROM [Catalog].[SpecialOffer] WHERE [ProductID] = @p0", product))
         ' A photo, uploaded and resized into the sizes web.config gives; the first one becomes the main photo.
         site.Get("admin/m_Product.aspx?ProductID=" & product & "&cmd=show_images")
-        PostFile(site, "FileUpload3", "lamp.png", Convert.FromBase64String(Png), "btnAddImage")
+        site.PostFile(Fields(), "FileUpload3", "lamp.png", Convert.FromBase64String(Png), "btnAddImage")
         Dim photo = Value("SELECT [ProductPhotoID] FROM [Catalog].[ProductPhoto] WHERE [ProductID] = @p0", product)
         Assert.Equal(photo & "_small.jpg", Value("SELECT [Photo] FROM [Catalog].[Product] WHERE [ID] = @p0", product))
         Assert.Contains(photo & "_xsmall.jpg", site.Html)
@@ -184,14 +149,14 @@ Public Class AdminCatalogTests
         Assert.Contains("CategoryID=" & category, site.Url.Query)
         Assert.Equal("0", Value("SELECT COUNT([ID2]) FROM [Catalog].[Product] WHERE [ID] = @p0", product))
         Assert.Equal("0", Value("SELECT COUNT([ID]) FROM [Catalog].[Offer] WHERE [ProductID] = @p0", product))
-        Assert.False(IO.File.Exists(IO.Path.Combine(WebRoot(), "products_pictures", photo & "_big.jpg")))
+        Assert.False(IO.File.Exists(IO.Path.Combine(Db.Folder, "web", "products_pictures", photo & "_big.jpg")))
         DeleteCategory(site, category)
     End Sub
 
     <Fact>
     Public Sub ProductPropertiesRelatedProductAndPriceListPrice()
-        Dim site = Admin()
-        Dim t = Tag()
+        Dim site = New Site().SignIn()
+        Dim t = Db.Unique()
         Dim category = AddCategory(site, "Chairs " & t)
         Dim product = AddProduct(site, category, "Office chair " & t, "90")
         Dim other = AddProduct(site, category, "Stool " & t, "20")
@@ -211,14 +176,17 @@ Public Class AdminCatalogTests
         site.Post(Fields("cboOtherProduct", category, "cboProduct", other), "btnOtherProductAdd")
         Assert.Equal(other, Value("SELECT [LinkedProductID] FROM [Catalog].[RelatedProduct] WHERE [ProductID] = @p0", product))
         Assert.Contains("Stool " & t, site.Html)
-        ' The price in the price list, changed; an empty price is refused.
+        ' The price in the price list, changed; an empty price and one that is no number are refused.
         site.Get("admin/m_Product.aspx?ProductID=" & product & "&cmd=show_price")
         Assert.Contains("Retail", site.Html)
         Click(site, "GridView1", "Select$0")
         Click(site, "DetailsView1", "Edit$0")
         Dim price = Regex.Match(site.Html, "name=""(DetailsView1\$ctl0[0-9])"" title=""Price""").Groups(1).Value
         Click(site, "DetailsView1\$ctl[0-9]+", "", Fields(price, ""))
+        Assert.Contains("Product without price", site.Html)
+        Click(site, "DetailsView1\$ctl[0-9]+", "", Fields(price, "ninety"))
         Assert.Contains("Sort value is incorrect", site.Html)
+        Assert.Equal(90D, CDec(Db.Scalar("SELECT [Price] FROM [Catalog].[Offer] WHERE [ProductID] = @p0 AND [OfferListID] = 6", product)))
         Click(site, "DetailsView1\$ctl[0-9]+", "", Fields(price, "95"))
         Assert.Equal(95D, CDec(Db.Scalar("SELECT [Price] FROM [Catalog].[Offer] WHERE [ProductID] = @p0 AND [OfferListID] = 6", product)))
         ' The admin's product page shows the property values and the related product.
@@ -231,8 +199,8 @@ Public Class AdminCatalogTests
 
     <Fact>
     Public Sub PropertyListAddRenameDeleteAndEmptyNameRefused()
-        Dim site = Admin()
-        Dim t = Tag()
+        Dim site = New Site().SignIn()
+        Dim t = Db.Unique()
         site.Get("admin/Properties.aspx")
         Click(site, "LinkButton1")
         Click(site, "DetailsView2\$ctl[0-9]+", "", Fields("txtName", ""))
@@ -250,8 +218,8 @@ Public Class AdminCatalogTests
 
     <Fact>
     Public Sub ProductWithoutNameAndProductsPastTheTrialLimitAreRefused()
-        Dim site = Admin()
-        Dim t = Tag()
+        Dim site = New Site().SignIn()
+        Dim t = Db.Unique()
         Dim category = AddCategory(site, "Trial " & t)
         site.Get("admin/m_Product.aspx?CategoryID=" & category)
         site.Post(Fields("cboCategory", category, "txtName", "", "txtPrice", "10"), "btnAdd_Edit")

@@ -1,15 +1,13 @@
 Imports System.IO
 Imports System.Net
 Imports System.Net.Http
-Imports System.Reflection
 Imports System.Text.RegularExpressions
 Imports Xunit
 
 ''' <summary>
 ''' The administration's content through the running site: news and news categories (job 29), info pages and
 ''' their categories (30), subscribers and deactivation reasons (31), messages to customers and subscribers (32).
-''' The admin's password is admin123; the debug account (superadmin / superadmin123) is put in the DebugAccount
-''' setting by the test that needs it. What a test adds it deletes again; the trial limits (5 news, 9 info pages)
+''' The admin's password is admin123. What a test adds it deletes again; the trial limits (5 news, 9 info pages)
 ''' are reached with rows the test inserts and removes.
 ''' </summary>
 <Collection("Storefront settings")>
@@ -23,13 +21,13 @@ Public Class AdminContentTests
     <Fact>
     Public Sub NewsWithAPictureIsAddedShownOnTheStorefrontAndDeleted()
         Const title = "Admin content test news"
-        Dim site = SignIn("admin123")
+        Dim site = New Site().SignIn()
         site.Get("admin/m_News.aspx")
-        Assert.Contains("100 x 100", Label(site, "lblImageSize"))
+        Assert.Contains("100 x 100", site.Label("lblImageSize"))
         Dim pictureName As String = Nothing
         Try
-            Upload(site, New Dictionary(Of String, String) From {{"ddlCategory", "2"}, {"txtTitle", title}, {"txtAnnotation", "Annotation of the test news"},
-                   {"FCKeditor1", "<p>Text of the test news</p>"}, {"chkShowOnMainPage", "on"}}, "FileUpload1", Convert.FromBase64String(Picture), "btnSave")
+            site.PostFile(New Dictionary(Of String, String) From {{"ddlCategory", "2"}, {"txtTitle", title}, {"txtAnnotation", "Annotation of the test news"},
+                          {"FCKeditor1", "<p>Text of the test news</p>"}, {"chkShowOnMainPage", "on"}}, "FileUpload1", "picture.png", Convert.FromBase64String(Picture), "btnSave")
             Assert.EndsWith("/admin/NewsAdmin2.aspx", site.Url.AbsolutePath)
             Assert.Contains(title, site.Html)
             Dim newsID = CInt(Db.Scalar("SELECT NewsID FROM [Settings].[News] WHERE Title = @p0", title))
@@ -54,26 +52,26 @@ Public Class AdminContentTests
             site.Post(New Dictionary(Of String, String), eventTarget:=RowTarget(site, title, "lnkDelete"))
             Assert.DoesNotContain(title, site.Html)
             Assert.Equal(0, CInt(Db.Scalar("SELECT COUNT(*) FROM [Settings].[News] WHERE Title = @p0", title)))
-            Assert.False(File.Exists(Path.Combine(Root(), "web", "news_pictures", pictureName)))
+            Assert.False(File.Exists(Path.Combine(Db.Folder, "web", "news_pictures", pictureName)))
         Finally
             Db.Scalar("DELETE FROM [Settings].[News] WHERE Title = @p0", title)
-            If pictureName IsNot Nothing Then File.Delete(Path.Combine(Root(), "web", "news_pictures", pictureName))
+            If pictureName IsNot Nothing Then File.Delete(Path.Combine(Db.Folder, "web", "news_pictures", pictureName))
         End Try
     End Sub
 
     <Fact>
     Public Sub NewsEditorRefusesAnEmptyTitleAndNewsBeyondTheTrialLimit()
-        Dim site = SignIn("admin123")
+        Dim site = New Site().SignIn()
         site.Get("admin/m_News.aspx")
         Dim count = CInt(Db.Scalar("SELECT COUNT(*) FROM [Settings].[News]"))
         site.Post(New Dictionary(Of String, String) From {{"txtTitle", ""}, {"FCKeditor1", "<p>Text</p>"}}, "btnSave")
-        Assert.Equal("No title", Label(site, "lblError"))
+        Assert.Equal("No title", site.Label("lblError"))
         Try
             For i = count + 1 To 6
                 Db.Scalar("INSERT INTO [Settings].[News] ([NewsCategoryID], [AddDate], [Title], [ShowOnMainPage]) VALUES (1, GETDATE(), N'Trial limit filler', 0)")
             Next
             site.Post(New Dictionary(Of String, String) From {{"txtTitle", "One news too many"}, {"FCKeditor1", "<p>Text</p>"}}, "btnSave")
-            Assert.Equal("Вы не можете добавлять больше новостей. Приобретите полную версию.", Label(site, "lblError"))
+            Assert.Equal("Вы не можете добавлять больше новостей. Приобретите полную версию.", site.Label("lblError"))
             Assert.Equal(0, CInt(Db.Scalar("SELECT COUNT(*) FROM [Settings].[News] WHERE Title = N'One news too many'")))
         Finally
             Db.Scalar("DELETE FROM [Settings].[News] WHERE Title IN (N'Trial limit filler', N'One news too many')")
@@ -83,18 +81,18 @@ Public Class AdminContentTests
     <Fact>
     Public Sub NewsCategoryIsAddedShownOnTheStorefrontAndAnEmptyNameRefused()
         Const name = "Admin content test category"
-        Dim site = SignIn("admin123")
+        Dim site = New Site().SignIn()
         site.Get("admin/NewsCategory.aspx")
-        site.Post(New Dictionary(Of String, String), eventTarget:=Target(site, "LinkButton1"))
+        site.Post(New Dictionary(Of String, String), eventTarget:=site.Target("LinkButton1"))
         site.Post(New Dictionary(Of String, String) From {{"DetailsView1$ctl01", ""}}, eventTarget:=LinkTarget(site, "Insert"))
-        Assert.Equal("Не указано название категории новостей.", Label(site, "Message"))
+        Assert.Equal("Не указано название категории новостей.", site.Label("Message"))
         Try
             site.Post(New Dictionary(Of String, String) From {{"DetailsView1$ctl01", name}}, eventTarget:=LinkTarget(site, "Insert"))
             Assert.Contains(name, site.Html)
             Dim categoryID = CInt(Db.Scalar("SELECT ID FROM [Settings].[NewsCategory] WHERE Name = @p0", name))
             Dim shopper As New Site()
             shopper.Get("Design1/News.aspx?CategoryID=" & categoryID)
-            Assert.EndsWith(" - " & name, Label(shopper, "lblPageName"))
+            Assert.EndsWith(" - " & name, shopper.Label("lblPageName"))
 
             site.Post(New Dictionary(Of String, String), eventTarget:=RowTarget(site, name, "lnkDelete"))
             Assert.DoesNotContain(name, site.Html)
@@ -109,10 +107,10 @@ Public Class AdminContentTests
     <Fact>
     Public Sub InfoPageIsAddedShownOnViewAuxAndAnEmptyNameRefused()
         Const name = "Admin content test page"
-        Dim site = SignIn("admin123")
+        Dim site = New Site().SignIn()
         site.Get("admin/AuxPage.aspx?cmd=addnew")
         site.Post(New Dictionary(Of String, String) From {{"DropDownList2", "14"}, {"FCKeditor1", "<p>Text</p>"}}, eventTarget:=LinkTarget(site, "Insert"))
-        Assert.Contains("Введите заголовок страницы", Label(site, "Message"))
+        Assert.Contains("Введите заголовок страницы", site.Label("Message"))
         Try
             site.Post(New Dictionary(Of String, String) From {{"DropDownList2", "14"}, {"DetailsView1$ctl01", name}, {"DetailsView1$ctl02", "Test page title"},
                       {"FCKeditor1", "<p>Text of the test page</p>"}, {"chkIndexAtSiteMap", "on"}, {"DetailsView1$ctl06", "9"}}, eventTarget:=LinkTarget(site, "Insert"))
@@ -122,11 +120,11 @@ Public Class AdminContentTests
             Assert.True(CInt(Db.Scalar("SELECT PsyID FROM [Settings].[AuxPage] WHERE AuxPageID = @p0", pageID)) > 30)
             Dim shopper As New Site()
             shopper.Get("Design1/ViewAux.aspx?ID=" & pageID)
-            Assert.Equal(name, Label(shopper, "lblPageName"))
+            Assert.Equal(name, shopper.Label("lblPageName"))
             Assert.Contains("<p>Text of the test page</p>", shopper.Html)
 
             site.Get("admin/AuxPage.aspx")
-            site.Post(New Dictionary(Of String, String) From {{"__EVENTARGUMENT", RowArgument(site, name, "Delete")}}, eventTarget:=Target(site, "GridView1"))
+            site.Post(New Dictionary(Of String, String) From {{"__EVENTARGUMENT", RowArgument(site, name, "Delete")}}, eventTarget:=site.Target("GridView1"))
             Assert.DoesNotContain(name, site.Html)
             Assert.Equal(0, CInt(Db.Scalar("SELECT COUNT(*) FROM [Settings].[AuxPage] WHERE PageName = @p0", name)))
         Finally
@@ -136,16 +134,16 @@ Public Class AdminContentTests
 
     <Fact>
     Public Sub InfoPagesBeyondTheTrialLimitAreRefused()
-        Dim site = SignIn("admin123")
+        Dim site = New Site().SignIn()
         Try
             For i = CInt(Db.Scalar("SELECT COUNT(*) FROM [Settings].[AuxPage]")) + 1 To 10
                 Db.Scalar("INSERT INTO [Settings].[AuxPage] ([PsyID], [AuxCategory], [PageName], [PageText]) VALUES (@p0, 14, N'Trial limit filler', N'x')", 9000 + i)
             Next
             site.Get("admin/AuxPage.aspx?cmd=addnew")
-            Assert.Contains("Вы не можете добавлять больше страниц. Приобретите полную версию.", Label(site, "Message"))
+            Assert.Contains("Вы не можете добавлять больше страниц. Приобретите полную версию.", site.Label("Message"))
             site.Post(New Dictionary(Of String, String) From {{"DropDownList2", "14"}, {"DetailsView1$ctl01", "One page too many"}, {"FCKeditor1", "<p>Text</p>"}},
                       eventTarget:=LinkTarget(site, "Insert"))
-            Assert.Contains("Вы не можете добавлять больше страниц.", Label(site, "Message"))
+            Assert.Contains("Вы не можете добавлять больше страниц.", site.Label("Message"))
             Assert.Equal(0, CInt(Db.Scalar("SELECT COUNT(*) FROM [Settings].[AuxPage] WHERE PageName = N'One page too many'")))
         Finally
             Db.Scalar("DELETE FROM [Settings].[AuxPage] WHERE PageName IN (N'Trial limit filler', N'One page too many')")
@@ -155,13 +153,13 @@ Public Class AdminContentTests
     <Fact>
     Public Sub InfoCategoryIsAddedFromATemplateAndAnEmptyNameRefused()
         Const name = "Admin content test info category"
-        Dim site = SignIn("admin123")
+        Dim site = New Site().SignIn()
         site.Get("admin/AuxCategory.aspx")
-        site.Post(New Dictionary(Of String, String), eventTarget:=Target(site, "lnkAdd"))
+        site.Post(New Dictionary(Of String, String), eventTarget:=site.Target("lnkAdd"))
         site.Post(New Dictionary(Of String, String) From {{"DropDownList1", CStr(Db.Scalar("SELECT AuxPageID FROM [Settings].[AuxPage] WHERE PageName = N'Delivery'"))}}, "btnTemplate")
         Assert.Contains("Pick up your order at the shop", WebUtility.HtmlDecode(site.Html))
         site.Post(New Dictionary(Of String, String) From {{"DetailsView1$ctl01", ""}}, eventTarget:=LinkTarget(site, "Insert"))
-        Assert.Equal("Empty name", Label(site, "Message"))
+        Assert.Equal("Empty name", site.Label("Message"))
         Try
             site.Post(New Dictionary(Of String, String) From {{"DetailsView1$ctl01", name}, {"DetailsView1$ctl02", "x"}, {"FCKeditor1", "<p>About the category</p>"}},
                       eventTarget:=LinkTarget(site, "Insert"))
@@ -169,7 +167,7 @@ Public Class AdminContentTests
             Assert.Equal(0, CInt(Db.Scalar("SELECT SortOrder FROM [Settings].[AuxCategory] WHERE Name = @p0", name)))
             Assert.Equal("<p>About the category</p>", CStr(Db.Scalar("SELECT Description FROM [Settings].[AuxCategory] WHERE Name = @p0", name)))
 
-            site.Post(New Dictionary(Of String, String) From {{"__EVENTARGUMENT", RowArgument(site, name, "Delete")}}, eventTarget:=Target(site, "GridView1"))
+            site.Post(New Dictionary(Of String, String) From {{"__EVENTARGUMENT", RowArgument(site, name, "Delete")}}, eventTarget:=site.Target("GridView1"))
             Assert.DoesNotContain(name, site.Html)
         Finally
             Db.Scalar("DELETE FROM [Settings].[AuxCategory] WHERE Name = @p0", name)
@@ -185,7 +183,7 @@ Public Class AdminContentTests
             Db.Scalar("UPDATE [Customers].[Customer] SET Subscribed4News = 1 WHERE Login = N'admin'")
             Db.Scalar("INSERT INTO [dbo].[Subscribe] ([Email], [ActivateCode], [DectivateCode], [Enable], [RegDate], [ActivateDate]) VALUES (@p0, N'a', N'd', 1, GETDATE(), GETDATE())", email)
             Db.Scalar("INSERT INTO [dbo].[SubscribeDeactivateReason] ([MessageText], [AddDate]) VALUES (@p0, GETDATE())", reason)
-            Dim site = SignIn("admin123")
+            Dim site = New Site().SignIn()
             site.Get("admin/SubscriptionUnreg.aspx")
             Assert.Contains(email, site.Html)
             site.Get("admin/SubscribeDeactivateReason.aspx")
@@ -204,70 +202,36 @@ Public Class AdminContentTests
     ' Messages to customers and subscribers (job 32)
 
     <Fact>
-    Public Sub MessageIsRefusedInDemoModeAndLoggedForTheDebugAccount()
+    Public Sub MessageIsCheckedMailedToSubscribedCustomersAndLogged()
         Const title = "Admin content test message"
-        Dim admin = SignIn("admin123")
-        admin.Get("admin/SendMessage.aspx")
-        admin.Post(New Dictionary(Of String, String) From {{"txtTitle", title}, {"FCKeditor1", "<p>Hello</p>"}, {"Whom", "rbToAll"}}, "btnSend")
-        Assert.Equal("Данный функционал не доступен в демо-версии", Label(admin, "lblError"))
-        Assert.Equal(0, CInt(Db.Scalar("SELECT COUNT(*) FROM [dbo].[MessageLog] WHERE Title = @p0", title)))
-
-        Dim added = CInt(Db.Scalar("SELECT COUNT(*) FROM [Settings].[Settings] WHERE Name = N'DebugAccount'")) = 0
-        If added Then Db.Scalar("INSERT INTO [Settings].[Settings] ([Name], [Value]) VALUES (N'DebugAccount', N'superadmin:B94E7A7707C2622433574AA55DBEA0FBF93A5C1F')")
+        Dim site = New Site().SignIn()
         Try
-            Dim site = SignIn("superadmin123")
+            Db.Scalar("UPDATE [Customers].[Customer] SET Subscribed4News = 1 WHERE Login = N'admin'")
             site.Get("admin/SendMessage.aspx")
             site.Post(New Dictionary(Of String, String) From {{"DropDownList1", CStr(Db.Scalar("SELECT ID FROM [Settings].[MailFormat] WHERE FormatType = 5"))}, {"Whom", "rbToAll"}}, "Button1")
             Assert.Contains("Dear #NAME#,", WebUtility.HtmlDecode(site.Html))
             site.Post(New Dictionary(Of String, String) From {{"txtTitle", ""}, {"FCKeditor1", "<p>Hello</p>"}, {"Whom", "rbToAll"}}, "btnSend")
-            Assert.Equal("Укажите тему письма", Label(site, "lblError"))
+            Assert.Equal("Укажите тему письма", site.Label("lblError"))
             site.Post(New Dictionary(Of String, String) From {{"txtTitle", "<b>News</b>"}, {"FCKeditor1", "<p>Hello</p>"}, {"Whom", "rbToAll"}}, "btnSend")
-            Assert.StartsWith("HTML  формат", Label(site, "lblError"))
+            Assert.StartsWith("HTML  формат", site.Label("lblError"))
             site.Post(New Dictionary(Of String, String) From {{"txtTitle", title}, {"FCKeditor1", ""}, {"Whom", "rbToAll"}}, "btnSend")
-            Assert.Equal("Укажите содержимое письма", Label(site, "lblError"))
+            Assert.Equal("Укажите содержимое письма", site.Label("lblError"))
+            Assert.DoesNotContain(Db.Mails(), Function(m) m.Subject = title)
 
             site.Post(New Dictionary(Of String, String) From {{"txtTitle", title}, {"FCKeditor1", "<p>Dear #NAME#, hello</p>"}, {"Whom", "rbToREG"}}, "btnSend")
+            Assert.Equal("", site.Label("lblError"))
+            Assert.Contains(Db.Mails(), Function(m) m.Subject = title AndAlso m.To = "shop@localhost" AndAlso m.Body.Contains("Dear Shop Administrator, hello"))
             Assert.Equal(1, CInt(Db.Scalar("SELECT COUNT(*) FROM [dbo].[MessageLog] WHERE Title = @p0", title)))
-            Assert.Contains(title, Label(site, "GridView1"))
-            site.Post(New Dictionary(Of String, String) From {{"Whom", "rbToAll"}}, eventTarget:=Target(site, "lnkDeleteFirst"))
+            Assert.Contains(title, site.Label("GridView1"))
+            site.Post(New Dictionary(Of String, String) From {{"Whom", "rbToAll"}}, eventTarget:=site.Target("lnkDeleteFirst"))
             Assert.Equal(0, CInt(Db.Scalar("SELECT COUNT(*) FROM [dbo].[MessageLog]")))
         Finally
+            Db.Scalar("UPDATE [Customers].[Customer] SET Subscribed4News = 0 WHERE Login = N'admin'")
             Db.Scalar("DELETE FROM [dbo].[MessageLog] WHERE Title = @p0", title)
-            If added Then Db.Scalar("DELETE FROM [Settings].[Settings] WHERE Name = N'DebugAccount'")
         End Try
     End Sub
 
     ' Steps the tests share
-
-    ''' <summary>A new session signed in on admin.aspx with the given password.</summary>
-    Private Shared Function SignIn(password As String) As Site
-        Dim site As New Site()
-        site.Get("Design1/admin.aspx")
-        site.Post(New Dictionary(Of String, String) From {{"txtPassword", password}}, "btnLogIn")
-        Return site
-    End Function
-
-    ''' <summary>
-    ''' Posts the current page's form as a browser posts an upload (multipart/form-data): its hidden fields, the given
-    ''' fields, the file and the button, in the site's own session.
-    ''' </summary>
-    Private Shared Sub Upload(site As Site, fields As Dictionary(Of String, String), fileField As String, file As Byte(), button As String)
-        Dim form As New MultipartFormDataContent()
-        For Each m As Match In Regex.Matches(site.Html, "<input[^>]*type=""hidden""[^>]*name=""([^""]*)""[^>]*value=""([^""]*)""")
-            form.Add(New StringContent(WebUtility.HtmlDecode(m.Groups(2).Value)), m.Groups(1).Value)
-        Next
-        For Each f In fields
-            form.Add(New StringContent(f.Value), site.Field(f.Key))
-        Next
-        form.Add(New StringContent("x"), site.Field(button))
-        Dim picture As New ByteArrayContent(file)
-        picture.Headers.ContentType = New Headers.MediaTypeHeaderValue("image/png")
-        form.Add(picture, site.Field(fileField), "picture.png")
-        Dim client = DirectCast(GetType(Site).GetField("client", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(site), HttpClient)
-        Dim response = client.PostAsync(site.Url, form).Result
-        site.Url = response.RequestMessage.RequestUri
-        site.Html = response.Content.ReadAsStringAsync().Result
-    End Sub
 
     ''' <summary>Width and height of a JPEG picture, read from its frame header.</summary>
     Private Shared Function JpegSize(jpeg As Byte()) As (Integer, Integer)
@@ -290,28 +254,8 @@ Public Class AdminContentTests
         Return Regex.Match(row, command & "\$\d+").Value
     End Function
 
-    ''' <summary>The event target of the link button or grid whose ID ends with the given control ID.</summary>
-    Private Shared Function Target(site As Site, id As String) As String
-        Return Regex.Match(site.Html, "__doPostBack\(&#39;([^&]*\$" & id & ")&#39;").Groups(1).Value
-    End Function
-
     ''' <summary>The event target of the details view's command link with the given text (Insert, Update).</summary>
     Private Shared Function LinkTarget(site As Site, text As String) As String
         Return Regex.Match(site.Html, "__doPostBack\(&#39;([^&]*DetailsView1\$ctl\d+)&#39;,&#39;&#39;\)"">" & text & "<").Groups(1).Value
-    End Function
-
-    ''' <summary>The text of the element whose ID ends with the given control ID.</summary>
-    Private Shared Function Label(site As Site, id As String) As String
-        Dim m = Regex.Match(site.Html, "<(\w+)[^>]*\bid=""(?:[^""]*_)?" & id & """[^>]*>(.*?)</\1>", RegexOptions.Singleline)
-        Return If(m.Success, Regex.Replace(WebUtility.HtmlDecode(m.Groups(2).Value), "<br\s*/?>", "").Trim(), "")
-    End Function
-
-    ''' <summary>The repository's folder (the one holding start.sh).</summary>
-    Private Shared Function Root() As String
-        Dim dir = New DirectoryInfo(AppContext.BaseDirectory)
-        While Not File.Exists(Path.Combine(dir.FullName, "start.sh"))
-            dir = dir.Parent
-        End While
-        Return dir.FullName
     End Function
 End Class

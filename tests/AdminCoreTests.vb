@@ -1,4 +1,3 @@
-Imports System.IO
 Imports System.Net
 Imports System.Text.RegularExpressions
 Imports Xunit
@@ -7,9 +6,8 @@ Imports Xunit
 ''' The administration area through the running site: login and refusal (job 18), dashboard (19), settings,
 ''' currencies, countries and mail templates (25), SQL console (33), activation (34), about pages (35),
 ''' shipping methods (26), payment methods (27) and order-price discounts (28). The admin's password is
-''' admin123, the debug account is superadmin / superadmin123 (named by the tests). Every session is in demo mode, so a
-''' plain admin may not save what the code guards with isDemoMode; the debug account may. What a test
-''' changes is put back after it; the tests run alone, as they change what the storefront shows.
+''' admin123, the debug account is superadmin / superadmin123 (named by the tests). What a test changes is put
+''' back after it; the tests run alone, as they change what the storefront shows.
 ''' </summary>
 <Collection("Storefront settings")>
 Public Class AdminCoreTests
@@ -22,19 +20,19 @@ Public Class AdminCoreTests
         site.Get("Design1/admin.aspx")
         site.Post(New Dictionary(Of String, String) From {{"txtPassword", "wrong"}}, "btnLogIn")
         Assert.EndsWith("/Design1/admin.aspx", site.Url.AbsolutePath)
-        Assert.Equal("Wrong password.", Label(site, "lblWrongPassword"))
+        Assert.Equal("Wrong password.", site.Label("lblWrongPassword"))
         site.Post(New Dictionary(Of String, String) From {{"txtPassword", "admin123"}}, "btnLogIn")
         Assert.EndsWith("/admin/default.aspx", site.Url.AbsolutePath)
-        Assert.Equal("Demo Shop", Label(site, "lblShopName"))
+        Assert.Equal("Demo Shop", site.Label("lblShopName"))
         Assert.Contains("images/logo_grey.gif", site.Html)
         Assert.DoesNotContain("Режим отладки", site.Html)
     End Sub
 
     <Fact>
     Public Sub DebugAccountLogsInInDebugMode()
-        Dim site = SignIn("superadmin123")
+        Dim site = New Site().SignIn("superadmin123")
         Assert.EndsWith("/admin/default.aspx", site.Url.AbsolutePath)
-        Assert.Contains("Режим отладки", Label(site, "lblIsDebug"))
+        Assert.Contains("Режим отладки", site.Label("lblIsDebug"))
         Assert.Contains("images/logo_red.gif", site.Html)
         Assert.Contains("SQLexec.aspx", site.Html)
     End Sub
@@ -45,9 +43,9 @@ Public Class AdminCoreTests
         shopper.Get("admin/CommonSettings.aspx")
         Assert.EndsWith("/Design1/AccessDenied.aspx", shopper.Url.AbsolutePath)
 
-        Dim admin = SignIn("admin123")
+        Dim admin = New Site().SignIn()
         Assert.DoesNotContain("SQLexec.aspx", admin.Html)
-        admin.Post(New Dictionary(Of String, String), eventTarget:=Target(admin, "lnkExit"))
+        admin.Post(New Dictionary(Of String, String), eventTarget:=admin.Target("lnkExit"))
         admin.Get("admin/default.aspx")
         Assert.EndsWith("/Design1/AccessDenied.aspx", admin.Url.AbsolutePath)
     End Sub
@@ -56,65 +54,55 @@ Public Class AdminCoreTests
 
     <Fact>
     Public Sub DashboardCountsAndSumsTheShop()
-        Dim site = SignIn("admin123")
-        Assert.Equal(Count("SELECT COUNT(*) FROM [Catalog].[Product]"), Label(site, "lblCommonProductsCOUNT"))
-        Assert.Equal(Count("SELECT COUNT(*) FROM [Catalog].[Category]"), Label(site, "lblProductCategoryCOUNT"))
-        Assert.Equal(Count("SELECT COUNT(*) FROM [Customers].[Customer]"), Label(site, "lblRegUserCOUNT"))
-        Assert.Equal(Count("SELECT COUNT(*) FROM [Catalog].[Currency]"), Label(site, "lblCurrencyCount"))
-        Assert.Equal(Count("SELECT COUNT(*) FROM [Order].[PaymentType] WHERE Enabled = 1"), Label(site, "lblPaymentMethodCount"))
-        Assert.Equal(Count("SELECT COUNT(*) FROM [Order].[ShippingMethod] WHERE Enabled = 1"), Label(site, "lblShippingMethodCount"))
-        Assert.Equal(Count("SELECT COUNT(*) FROM [Order].[Order]"), Label(site, "lblAllOrdersCOUNT"))
+        Dim site = New Site().SignIn()
+        Assert.Equal(Count("SELECT COUNT(*) FROM [Catalog].[Product]"), site.Label("lblCommonProductsCOUNT"))
+        Assert.Equal(Count("SELECT COUNT(*) FROM [Catalog].[Category]"), site.Label("lblProductCategoryCOUNT"))
+        Assert.Equal(Count("SELECT COUNT(*) FROM [Customers].[Customer]"), site.Label("lblRegUserCOUNT"))
+        Assert.Equal(Count("SELECT COUNT(*) FROM [Catalog].[Currency]"), site.Label("lblCurrencyCount"))
+        Assert.Equal(Count("SELECT COUNT(*) FROM [Order].[PaymentType] WHERE Enabled = 1"), site.Label("lblPaymentMethodCount"))
+        Assert.Equal(Count("SELECT COUNT(*) FROM [Order].[ShippingMethod] WHERE Enabled = 1"), site.Label("lblShippingMethodCount"))
+        Assert.Equal(Count("SELECT COUNT(*) FROM [Order].[Order]"), site.Label("lblAllOrdersCOUNT"))
         Dim sum = CDec(Db.Scalar("SELECT ISNULL(SUM([Sum]), 0) FROM [Order].[Order]"))
-        Assert.Equal("(" & sum.ToString("#,##0", Globalization.CultureInfo.GetCultureInfo("en-US")) & " руб.)", Label(site, "lblSUMAllOrders"))
-        Assert.Equal("http://127.0.0.1:8080/Design1", Label(site, "lblShopURL"))
+        Assert.Equal("(" & sum.ToString("#,##0", Globalization.CultureInfo.GetCultureInfo("en-US")) & " руб.)", site.Label("lblSUMAllOrders"))
+        Assert.Equal("http://127.0.0.1:8080/Design1", site.Label("lblShopURL"))
         Assert.DoesNotContain("(False)", site.Html)
     End Sub
 
     ' Settings, currencies, countries, mail templates (job 25)
 
     <Fact>
-    Public Sub ShopSettingIsSavedAndReadBack()
-        Dim site = SignIn("superadmin123")
+    Public Sub ShopSettingNeedsTheShopUrlAndIsSavedAndReadBack()
+        Dim site = New Site().SignIn()
         site.Get("admin/CommonSettings.aspx")
-        Assert.Equal("Demo Shop", Input(site, "txtShopName"))
+        Assert.Equal("Demo Shop", site.Input("txtShopName"))
         Try
-            Submit(site, New Dictionary(Of String, String) From {{"txtShopName", "Demo Shop Two"}}, "Button1")
-            Assert.Equal("Changes saved", Label(site, "lblError"))
+            site.Submit(New Dictionary(Of String, String) From {{"TextBox1", ""}, {"txtShopName", "Nameless"}}, "Button1")
+            Assert.Equal("No URL", site.Label("lblError"))
+            Assert.Equal("Demo Shop", Setting("ShopName"))
+            site.Get("admin/CommonSettings.aspx")
+            site.Submit(New Dictionary(Of String, String) From {{"txtShopName", "Demo Shop Two"}}, "Button1")
+            Assert.Equal("Changes saved", site.Label("lblError"))
             Assert.Equal("Demo Shop Two", Setting("ShopName"))
             site.Get("admin/CommonSettings.aspx")
-            Assert.Equal("Demo Shop Two", Input(site, "txtShopName"))
+            Assert.Equal("Demo Shop Two", site.Input("txtShopName"))
             site.Get("admin/default.aspx")
-            Assert.Equal("Demo Shop Two", Label(site, "lblShopName"))
+            Assert.Equal("Demo Shop Two", site.Label("lblShopName"))
         Finally
             Db.Scalar("UPDATE [Settings].[Settings] SET [Value] = 'Demo Shop' WHERE [Name] = 'ShopName'")
         End Try
     End Sub
 
     <Fact>
-    Public Sub SettingsNeedTheShopUrlAndAreNotSavedInDemoMode()
-        Dim debug = SignIn("superadmin123")
-        debug.Get("admin/CommonSettings.aspx")
-        Submit(debug, New Dictionary(Of String, String) From {{"TextBox1", ""}, {"txtShopName", "Nameless"}}, "Button1")
-        Assert.Equal("No URL", Label(debug, "lblError"))
-
-        Dim admin = SignIn("admin123")
-        admin.Get("admin/CommonSettings.aspx")
-        Submit(admin, New Dictionary(Of String, String) From {{"txtShopName", "Demo mode shop"}}, "Button1")
-        Assert.Equal("Demo not custom", Label(admin, "lblError"))
-        Assert.Equal("Demo Shop", Setting("ShopName"))
-    End Sub
-
-    <Fact>
     Public Sub CurrencyIsAddedEditedAndChecked()
-        Dim site = SignIn("admin123")
+        Dim site = New Site().SignIn()
         site.Get("admin/Currencies.aspx")
-        site.Post(New Dictionary(Of String, String), eventTarget:=Target(site, "LinkButton1"))
+        site.Post(New Dictionary(Of String, String), eventTarget:=site.Target("LinkButton1"))
         Click(site, "Insert", DetailsFields(site, "", "£", "45", "GBP"))
-        Assert.Equal("No name", Label(site, "Message"))
+        Assert.Equal("No name", site.Label("Message"))
         Click(site, "Insert", DetailsFields(site, "Pound", "£", "45x", "GBP"))
-        Assert.Equal("Not number", Label(site, "Message"))
+        Assert.Equal("Not number", site.Label("Message"))
         Click(site, "Insert", DetailsFields(site, "Pound", "£", "45", "GBPX"))
-        Assert.Equal("ISO 3 more", Label(site, "Message"))
+        Assert.Equal("ISO 3 more", site.Label("Message"))
         Assert.Equal(0, CInt(Db.Scalar("SELECT COUNT(*) FROM [Catalog].[Currency] WHERE CurrencyISO3 LIKE 'GBP%'")))
         Try
             Click(site, "Insert", DetailsFields(site, "Pound", "£", "45", "GBP"))
@@ -131,13 +119,13 @@ Public Class AdminCoreTests
 
     <Fact>
     Public Sub CountryIsAddedAndItsCodesAreChecked()
-        Dim site = SignIn("admin123")
+        Dim site = New Site().SignIn()
         site.Get("admin/Country.aspx")
-        site.Post(New Dictionary(Of String, String), eventTarget:=Target(site, "LinkButton1"))
+        site.Post(New Dictionary(Of String, String), eventTarget:=site.Target("LinkButton1"))
         Click(site, "Insert", DetailsFields(site, "Italy", "ITA", "ITA"))
-        Assert.Equal("ISO 2 more", Label(site, "Message"))
+        Assert.Equal("ISO 2 more", site.Label("Message"))
         Click(site, "Insert", DetailsFields(site, "Italy", "IT", "ITAL"))
-        Assert.Equal("ISO 3 more", Label(site, "Message"))
+        Assert.Equal("ISO 3 more", site.Label("Message"))
         Assert.Equal(0, CInt(Db.Scalar("SELECT COUNT(*) FROM [Customers].[Country] WHERE CountryName = 'Italy'")))
         Try
             Click(site, "Insert", DetailsFields(site, "Italy", "IT", "ITA"))
@@ -151,13 +139,13 @@ Public Class AdminCoreTests
     <Fact>
     Public Sub MailTemplateIsEditedAndUsedByTheFeedbackMail()
         Dim old = CStr(Db.Scalar("SELECT FormatText FROM [Settings].[MailFormat] WHERE FormatType = 8"))
-        Dim site = SignIn("admin123")
+        Dim site = New Site().SignIn()
         site.Get("admin/MailFormat.aspx")
         SelectRow(site, "Feedback")
         Assert.Contains(WebUtility.HtmlEncode(old), site.Html)
         Try
             Click(site, "Update", New Dictionary(Of String, String) From {{"txtSortOrderItemTemplate", "first"}})
-            Assert.Equal("Sort order must be an integer", Label(site, "Message"))
+            Assert.Equal("Sort order must be an integer", site.Label("Message"))
             Dim text = "<p>Feedback (edited " & Guid.NewGuid().ToString("N") & ")</p>"
             Click(site, "Update", New Dictionary(Of String, String) From {{"txtSortOrderItemTemplate", "1"}, {"txtFormatText", text}})
             Assert.Equal(text, CStr(Db.Scalar("SELECT FormatText FROM [Settings].[MailFormat] WHERE FormatType = 8")))
@@ -165,7 +153,7 @@ Public Class AdminCoreTests
             Dim shop As New Site()
             shop.Get("Design1/Feedback.aspx")
             shop.Post(New Dictionary(Of String, String) From {{"txtSenderName", "Anna"}, {"ctl00$ContentPlaceHolder1$txtEmail", "anna@example.com"}, {"txtSubject", "Template"}, {"txtMessage", "Hello"}}, "btnSend")
-            Assert.Contains(text, MailBodies())
+            Assert.Contains(Db.Mails(), Function(m) m.Body.Contains(text))
         Finally
             Db.Scalar("UPDATE [Settings].[MailFormat] SET FormatText = @p0, SortOrder = 1 WHERE FormatType = 8", old)
         End Try
@@ -175,11 +163,11 @@ Public Class AdminCoreTests
 
     <Fact>
     Public Sub SqlConsoleIsForTheDebugAccountOnly()
-        Dim admin = SignIn("admin123")
+        Dim admin = New Site().SignIn()
         admin.Get("admin/SQLexec.aspx")
         Assert.EndsWith("/admin/default.aspx", admin.Url.AbsolutePath)
 
-        Dim site = SignIn("superadmin123")
+        Dim site = New Site().SignIn("superadmin123")
         site.Get("admin/SQLexec.aspx")
         site.Post(New Dictionary(Of String, String) From {{"txtlogin", "superadmin"}, {"txtPWD", "wrong"}}, "Button2")
         Assert.DoesNotContain("TextBox1", site.Html)
@@ -187,14 +175,14 @@ Public Class AdminCoreTests
         site.Post(New Dictionary(Of String, String) From {{"TextBox1", "SELECT [Value] FROM [Settings].[Settings] WHERE [Name] = 'CatalogName'"}, {"CheckBox1", "on"}}, "Button1")
         Assert.Contains("<td>Demo Shop catalogue</td>", site.Html)
         site.Post(New Dictionary(Of String, String) From {{"TextBox1", "SELECT * FROM NoSuchTable"}, {"CheckBox1", "on"}}, "Button1")
-        Assert.Contains("NoSuchTable", Label(site, "lblError"))
+        Assert.Contains("NoSuchTable", site.Label("lblError"))
     End Sub
 
     ' Activation and trial (job 34)
 
     <Fact>
     Public Sub ActivationCodeIsRefusedAndTheTrialKept()
-        Dim site = SignIn("admin123")
+        Dim site = New Site().SignIn()
         site.Get("admin/Activation.aspx")
         site.Post(New Dictionary(Of String, String) From {{"txtActivateCode", "ABCD-EFGH-1234"}}, "Button6")
         Assert.EndsWith("/admin/Activation.aspx", site.Url.AbsolutePath)
@@ -207,7 +195,7 @@ Public Class AdminCoreTests
 
     <Fact>
     Public Sub AboutPagesOpenForTheAdminOnly()
-        Dim site = SignIn("admin123")
+        Dim site = New Site().SignIn()
         site.Get("admin/adevabout.aspx")
         Assert.Contains("<h1>About system</h1>", site.Html)
         site.Get("admin/about.aspx")
@@ -223,16 +211,16 @@ Public Class AdminCoreTests
 
     <Fact>
     Public Sub ShippingPricesAreSavedAndUsedByTheCheckout()
-        Dim site = SignIn("admin123")
-        site.Post(New Dictionary(Of String, String) From {{"__EVENTARGUMENT", MenuItem(site, "Fixed price")}}, eventTarget:=Target(site, "Menu1"))
+        Dim site = New Site().SignIn()
+        site.Post(New Dictionary(Of String, String) From {{"__EVENTARGUMENT", MenuItem(site, "Fixed price")}}, eventTarget:=site.Target("Menu1"))
         Assert.EndsWith("/admin/ShippingMethod_FixedPrice.aspx", site.Url.AbsolutePath)
-        Assert.Equal("300", Input(site, "txtFixedShippingPrice"))
+        Assert.Equal("300", site.Input("txtFixedShippingPrice"))
         Try
-            Submit(site, New Dictionary(Of String, String) From {{"txtFixedShippingPrice", "350"}}, "btnSave")
+            site.Submit(New Dictionary(Of String, String) From {{"txtFixedShippingPrice", "350"}}, "btnSave")
             site.Get("admin/ShippingMethod_PerKG.aspx")
-            Submit(site, New Dictionary(Of String, String) From {{"txt1kgPrice", "60"}}, "btnSave")
+            site.Submit(New Dictionary(Of String, String) From {{"txt1kgPrice", "60"}}, "btnSave")
             site.Get("admin/ShippingMethod_FixedPrice.aspx")
-            Assert.Equal("350", Input(site, "txtFixedShippingPrice"))
+            Assert.Equal("350", site.Input("txtFixedShippingPrice"))
 
             ' The admin is a customer too: his basket (a mouse, 0.1 kg) at the checkout's shipping step.
             Dim shop = Customer()
@@ -247,14 +235,7 @@ Public Class AdminCoreTests
 
     <Fact>
     Public Sub ShippingMethodAndModuleAreSwitchedOff()
-        Dim admin = SignIn("admin123")
-        admin.Get("admin/shippingmethod.aspx")
-        SelectRow(admin, "Express")
-        Click(admin, "Edit")
-        Click(admin, "Update", uncheck:={DetailsInputs(admin)(3)})
-        Assert.Equal("Данный функционал не доступен в демо версии", Label(admin, "Message"))
-
-        Dim site = SignIn("superadmin123")
+        Dim site = New Site().SignIn()
         site.Get("admin/shippingmethod.aspx")
         Try
             SelectRow(site, "Express")
@@ -263,7 +244,7 @@ Public Class AdminCoreTests
             Assert.False(CBool(Db.Scalar("SELECT Enabled FROM [Order].[ShippingMethod] WHERE Name = 'Express'")))
             ' A module switched off hands its shipping methods to the no-charge module.
             site.Get("admin/ShippingMethod_PerKG.aspx")
-            Submit(site, New Dictionary(Of String, String), "btnSave", uncheck:={"chkModuleEnabled"})
+            site.Submit(New Dictionary(Of String, String), "btnSave", uncheck:={"chkModuleEnabled"})
             Assert.False(CBool(Db.Scalar("SELECT Enabled FROM [Settings].[ShippingModule] WHERE ModuleID = 3")))
             Assert.Equal(1, CInt(Db.Scalar("SELECT ShippingModuleID FROM [Order].[ShippingMethod] WHERE Name = 'Post'")))
             Assert.Contains(">Price per kg<", site.Html)
@@ -276,22 +257,16 @@ Public Class AdminCoreTests
 
     <Fact>
     Public Sub PaymentModuleSettingIsSavedAndUsedByThePaymentForm()
-        Dim admin = SignIn("admin123")
-        admin.Get("admin/PaymentMethods_PayPal.aspx")
-        Submit(admin, New Dictionary(Of String, String) From {{"txtEmail", "pay@example.com"}}, "btnSave")
-        Assert.StartsWith("Данный метод оплаты недоступен", Label(admin, "lblError"))
-        Assert.Equal("shop@localhost", ModuleSetting(6, "PayPal e-mail"))
-
-        Dim site = SignIn("superadmin123")
+        Dim site = New Site().SignIn()
         Dim order = 0, enabled = Db.Scalar("SELECT Enabled FROM [Settings].[PaymentModule] WHERE ModuleID = 6")
         Try
-            site.Post(New Dictionary(Of String, String) From {{"__EVENTARGUMENT", MenuItem(site, "PayPal")}}, eventTarget:=Target(site, "Menu1"))
+            site.Post(New Dictionary(Of String, String) From {{"__EVENTARGUMENT", MenuItem(site, "PayPal")}}, eventTarget:=site.Target("Menu1"))
             Assert.EndsWith("/admin/PaymentMethods_PayPal.aspx", site.Url.AbsolutePath)
-            Submit(site, New Dictionary(Of String, String) From {{"txtEmail", "pay@example.com"}, {"chkModuleEnabled", "on"}}, "btnSave")
+            site.Submit(New Dictionary(Of String, String) From {{"txtEmail", "pay@example.com"}, {"chkModuleEnabled", "on"}}, "btnSave")
             Assert.Equal("pay@example.com", ModuleSetting(6, "PayPal e-mail"))
             Assert.Contains("PayPal (Enabled)", site.Html)
             site.Get("admin/PaymentMethods_PayPal.aspx")
-            Assert.Equal("pay@example.com", Input(site, "txtEmail"))
+            Assert.Equal("pay@example.com", site.Input("txtEmail"))
 
             ' The admin as a customer pays his order with PayPal: the form names the saved account.
             Dim shop = Customer()
@@ -304,22 +279,17 @@ Public Class AdminCoreTests
             Assert.EndsWith("/Design1/GoToPayment.aspx", shop.Url.AbsolutePath)
             Assert.Contains("name='business' value='pay@example.com'", shop.Html)
         Finally
-            Db.Scalar("DELETE FROM [Order].[OrderedCart] WHERE OrderID = @p0; DELETE FROM [Order].[ShoppingCart] WHERE OrderID = @p0; DELETE FROM [Order].[Notification] WHERE OrderID = @p0; DELETE FROM [Order].[Order] WHERE OrderID = @p0; DELETE FROM [Order].[TempOrder] WHERE CustomerID = 1", order)
+            Db.DeleteOrder(order)
+            Db.Scalar("DELETE FROM [Order].[TempOrder] WHERE CustomerID = 1")
             Db.Scalar("UPDATE [Settings].[PaymentModuleSettings] SET SettingValue = 'shop@localhost' WHERE ModuleID = 6; UPDATE [Settings].[PaymentModule] SET Enabled = @p0 WHERE ModuleID = 6", enabled)
         End Try
     End Sub
 
     <Fact>
     Public Sub PaymentTypeIsAddedForAModule()
-        Dim admin = SignIn("admin123")
-        admin.Get("admin/default3.aspx")
-        admin.Post(New Dictionary(Of String, String), eventTarget:=Target(admin, "LinkButton1"))
-        Click(admin, "Insert", DetailsFields(admin, "Card", "Pay by card."))
-        Assert.StartsWith("Данный метод доставки в Вашем тарифном плане недоступен", Label(admin, "Message"))
-
-        Dim site = SignIn("superadmin123")
+        Dim site = New Site().SignIn()
         site.Get("admin/default3.aspx")
-        site.Post(New Dictionary(Of String, String), eventTarget:=Target(site, "LinkButton1"))
+        site.Post(New Dictionary(Of String, String), eventTarget:=site.Target("LinkButton1"))
         Try
             Dim fields = DetailsFields(site, "Card", "Pay by card.")
             fields("ddlModule") = "8"
@@ -335,13 +305,13 @@ Public Class AdminCoreTests
 
     <Fact>
     Public Sub PriceRangeDiscountIsAddedAndChecked()
-        Dim site = SignIn("admin123")
+        Dim site = New Site().SignIn()
         site.Get("admin/Discount_PriceRange.aspx")
         Assert.Contains("<td>50000.00</td><td>3.00</td>", site.Html)
         Click(site, "Insert", DetailsFields(site, "lots", "7"))
-        Assert.Equal("No numeric price range", Label(site, "Message"))
+        Assert.Equal("No numeric price range", site.Label("Message"))
         Click(site, "Insert", DetailsFields(site, "200000", "seven"))
-        Assert.Equal("No numeric percent discount", Label(site, "Message"))
+        Assert.Equal("No numeric percent discount", site.Label("Message"))
         Try
             Click(site, "Insert", DetailsFields(site, "200000", "7"))
             Assert.Equal(7D, CDec(Db.Scalar("SELECT PercentDiscount FROM [Order].[OrderPriceDiscount] WHERE PriceRange = 200000")))
@@ -352,15 +322,6 @@ Public Class AdminCoreTests
     End Sub
 
     ' Steps the tests share
-
-    ''' <summary>A new session signed in on admin.aspx with the given password.</summary>
-    Private Shared Function SignIn(password As String) As Site
-        Db.NameDebugAccount()
-        Dim site As New Site()
-        site.Get("Design1/admin.aspx")
-        site.Post(New Dictionary(Of String, String) From {{"txtPassword", password}}, "btnLogIn")
-        Return site
-    End Function
 
     ''' <summary>The admin signed in on the storefront, with a mouse in his basket.</summary>
     Private Shared Function Customer() As Site
@@ -373,38 +334,10 @@ Public Class AdminCoreTests
         Return shop
     End Function
 
-    ''' <summary>Posts the page's form as a browser does: every field with its current value, changed by the given fields.</summary>
-    Private Shared Sub Submit(site As Site, fields As Dictionary(Of String, String), button As String, Optional uncheck As String() = Nothing,
-                              Optional target As String = Nothing, Optional argument As String = "")
-        Dim form As New Dictionary(Of String, String)
-        For Each m As Match In Regex.Matches(site.Html, "<input\b[^>]*>")
-            Dim type = Attr(m.Value, "type"), name = Attr(m.Value, "name")
-            If name Is Nothing OrElse type = "hidden" OrElse type = "submit" OrElse type = "image" Then Continue For
-            If type = "checkbox" AndAlso Not m.Value.Contains("checked") Then Continue For
-            form(name) = If(type = "checkbox", "on", WebUtility.HtmlDecode(If(Attr(m.Value, "value"), "")))
-        Next
-        For Each m As Match In Regex.Matches(site.Html, "<textarea\b[^>]*name=""([^""]*)""[^>]*>\r?\n?(.*?)</textarea>", RegexOptions.Singleline)
-            form(m.Groups(1).Value) = WebUtility.HtmlDecode(m.Groups(2).Value)
-        Next
-        For Each m As Match In Regex.Matches(site.Html, "<select\b[^>]*name=""([^""]*)""[^>]*>(.*?)</select>", RegexOptions.Singleline)
-            Dim options = Regex.Matches(m.Groups(2).Value, "<option[^>]*>").Cast(Of Match)().ToList()
-            Dim chosen = If(options.FirstOrDefault(Function(o) o.Value.Contains("selected")), options.FirstOrDefault())
-            If chosen IsNot Nothing Then form(m.Groups(1).Value) = WebUtility.HtmlDecode(Attr(chosen.Value, "value"))
-        Next
-        For Each name In If(uncheck, {})
-            form.Remove(site.Field(name))
-        Next
-        For Each f In fields
-            form(site.Field(f.Key)) = f.Value
-        Next
-        If target IsNot Nothing Then form("__EVENTARGUMENT") = argument
-        site.Post(form, button, target)
-    End Sub
-
     ''' <summary>Clicks the grid or details view link with the given text, the form posted as it stands, changed by the given fields.</summary>
     Private Shared Sub Click(site As Site, text As String, Optional fields As Dictionary(Of String, String) = Nothing, Optional uncheck As String() = Nothing)
         Dim link = Regex.Match(WebUtility.HtmlDecode(site.Html), "__doPostBack\('([^']*)','([^']*)'\)"">" & Regex.Escape(text) & "</a>")
-        Submit(site, If(fields, New Dictionary(Of String, String)), Nothing, uncheck, link.Groups(1).Value, link.Groups(2).Value)
+        site.Submit(If(fields, New Dictionary(Of String, String)), Nothing, uncheck, link.Groups(1).Value, link.Groups(2).Value)
     End Sub
 
     ''' <summary>Selects the grid row whose first column shows the given text.</summary>
@@ -430,28 +363,6 @@ Public Class AdminCoreTests
         Return Enumerable.Range(0, values.Length).ToDictionary(Function(i) names(i), Function(i) values(i))
     End Function
 
-    ''' <summary>The event target of the control whose ID ends with the given control ID.</summary>
-    Private Shared Function Target(site As Site, id As String) As String
-        Return Regex.Match(WebUtility.HtmlDecode(site.Html), "__doPostBack\('([^']*\$" & id & ")'").Groups(1).Value
-    End Function
-
-    ''' <summary>The text of the element whose ID ends with the given control ID, without the line break msgErr puts first.</summary>
-    Private Shared Function Label(site As Site, id As String) As String
-        Dim m = Regex.Match(site.Html, "<(\w+)[^>]*\bid=""(?:[^""]*_)?" & id & """[^>]*>(.*?)</\1>", RegexOptions.Singleline)
-        Return If(m.Success, WebUtility.HtmlDecode(Regex.Replace(m.Groups(2).Value, "^<br ?/>", "")).Trim(), "")
-    End Function
-
-    ''' <summary>The value of the text box whose ID ends with the given control ID.</summary>
-    Private Shared Function Input(site As Site, id As String) As String
-        Dim m = Regex.Match(site.Html, "<input\b[^>]*\bid=""(?:[^""]*_)?" & id & """[^>]*>")
-        Return WebUtility.HtmlDecode(If(Attr(m.Value, "value"), ""))
-    End Function
-
-    Private Shared Function Attr(tag As String, name As String) As String
-        Dim m = Regex.Match(tag, "\b" & name & "=""([^""]*)""")
-        Return If(m.Success, m.Groups(1).Value, Nothing)
-    End Function
-
     Private Shared Function Count(sql As String) As String
         Return CStr(Db.Scalar(sql))
     End Function
@@ -462,24 +373,5 @@ Public Class AdminCoreTests
 
     Private Shared Function ModuleSetting(moduleID As Integer, name As String) As String
         Return CStr(Db.Scalar("SELECT SettingValue FROM [Settings].[PaymentModuleSettings] WHERE ModuleID = @p0 AND SettingName = @p1", moduleID, name))
-    End Function
-
-    ''' <summary>The bodies of the mails the shop sent, from the SMTP server's log (run/mail.log), base64 decoded.</summary>
-    Private Shared Function MailBodies() As String
-        Dim dir = New DirectoryInfo(AppContext.BaseDirectory)
-        While Not File.Exists(Path.Combine(dir.FullName, "start.sh"))
-            dir = dir.Parent
-        End While
-        Dim log As String
-        Using reader As New StreamReader(New FileStream(Path.Combine(dir.FullName, "run", "mail.log"), FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
-            log = reader.ReadToEnd()
-        End Using
-        Dim bodies As New Text.StringBuilder()
-        For Each m As Match In Regex.Matches(log, "-+ MESSAGE FOLLOWS -+\r?\n(.*?)-+ END MESSAGE -+", RegexOptions.Singleline)
-            Dim lines = Regex.Matches(m.Groups(1).Value, "^b'(.*)'$", RegexOptions.Multiline).Select(Function(l) l.Groups(1).Value).ToList()
-            Dim body = String.Join("", lines.Skip(lines.IndexOf("") + 1))
-            bodies.AppendLine(If(m.Value.Contains("base64"), Text.Encoding.UTF8.GetString(Convert.FromBase64String(body)), body))
-        Next
-        Return bodies.ToString()
     End Function
 End Class

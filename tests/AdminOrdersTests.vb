@@ -1,5 +1,3 @@
-Imports System.IO
-Imports System.Net
 Imports System.Security.Cryptography
 Imports System.Text
 Imports System.Text.RegularExpressions
@@ -7,30 +5,25 @@ Imports Xunit
 
 ''' <summary>
 ''' A customer with a contact and an order placed through the storefront checkout, shared by the tests of
-''' AdminOrdersTests and removed after them; the debug account is named for them.
+''' AdminOrdersTests and removed after them.
 ''' </summary>
 Public Class PlacedOrder
     Implements IDisposable
 
-    Public ReadOnly Login As String = Unique()
+    Public ReadOnly Login As String = Db.Unique()
     Public ReadOnly CustomerID As Integer
     Public ReadOnly OrderID As Integer
 
     Public Sub New()
-        Db.NameDebugAccount()
         Dim shopper = Register(Login)
         CustomerID = CInt(Db.Scalar("SELECT ID FROM [Customers].[Customer] WHERE Login = @p0", Login))
         OrderID = PlaceOrder(shopper, CustomerID)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        DeleteOrder(OrderID)
+        Db.DeleteOrder(OrderID)
         DeleteCustomer(CustomerID)
     End Sub
-
-    Public Shared Function Unique() As String
-        Return "t" & Guid.NewGuid().ToString("N").Substring(0, 10)
-    End Function
 
     Public Shared Function Hash(text As String) As String
         Return Convert.ToHexString(SHA1.HashData(Encoding.UTF8.GetBytes(text)))
@@ -62,10 +55,6 @@ Public Class PlacedOrder
         Return CInt(Db.Scalar("SELECT MAX(OrderID) FROM [Order].[Order] WHERE CustomerID = @p0", customerID))
     End Function
 
-    Public Shared Sub DeleteOrder(orderID As Integer)
-        Db.Scalar("DELETE FROM [Order].[OrderedCart] WHERE OrderID = @p0; DELETE FROM [Order].[ShoppingCart] WHERE OrderID = @p0; DELETE FROM [Order].[Notification] WHERE OrderID = @p0; DELETE FROM [Order].[Order] WHERE OrderID = @p0", orderID)
-    End Sub
-
     Public Shared Sub DeleteCustomer(customerID As Integer)
         Db.Scalar("DELETE FROM [Customers].[CustomerContact] WHERE CustomerID = @p0; DELETE FROM [Customers].[Customer] WHERE ID = @p0", customerID)
     End Sub
@@ -74,8 +63,7 @@ End Class
 ''' <summary>
 ''' Orders (job 23: search, view, status, status names, notification settings) and customers (job 24:
 ''' search, view, edit, password, contacts, group, delete) in the admin area, on an order placed through the
-''' storefront. Every session is in demo mode: a plain admin may not change an order's status or a customer,
-''' the debug account (superadmin / superadmin123) may. Rows a test changes are put back after it.
+''' storefront, by the admin (admin123). Rows a test changes are put back after it.
 ''' </summary>
 <Collection("Storefront settings")>
 Public Class AdminOrdersTests
@@ -91,7 +79,7 @@ Public Class AdminOrdersTests
 
     <Fact>
     Public Sub OrderSearchFindsTheOrderByNumberAndByStatus()
-        Dim site = SignIn("admin123")
+        Dim site = New Site().SignIn()
         site.Get("admin/ordersearch.aspx")
         Assert.Contains(order.OrderID, Orders(site))
         site.Post(New Dictionary(Of String, String) From {{"txtOrderID", CStr(order.OrderID)}}, "btnSearchByID")
@@ -107,53 +95,47 @@ Public Class AdminOrdersTests
 
     <Fact>
     Public Sub OrderSearchRefusesANumberThatIsNoNumberAndFindsNoneForAnUnknownOne()
-        Dim site = SignIn("admin123")
+        Dim site = New Site().SignIn()
         site.Get("admin/ordersearch.aspx")
         site.Post(New Dictionary(Of String, String) From {{"txtOrderID", "999999"}}, "btnSearchByID")
-        Assert.Equal("", Label(site, "lblEmpty"))
+        Assert.Equal("", site.Label("lblEmpty"))
         Assert.Empty(Orders(site))
         site.Post(New Dictionary(Of String, String) From {{"txtOrderID", "abc"}}, "btnSearchByID")
-        Assert.Equal("*", Label(site, "lblEmpty"))
+        Assert.Equal("*", site.Label("lblEmpty"))
         Assert.Empty(Orders(site))
     End Sub
 
     <Fact>
     Public Sub ViewOrderShowsItemsDeliveryPaymentAndTotals()
-        Dim site = SignIn("admin123")
+        Dim site = New Site().SignIn()
         site.Get("admin/ordersearch.aspx")
         site.Post(New Dictionary(Of String, String), eventTarget:=OrderLink(site, order.OrderID))
         Assert.EndsWith("/admin/ViewOrder.aspx", site.Url.AbsolutePath)
-        Assert.Equal("Order No. " & order.OrderID, Label(site, "lblOrderID"))
-        Assert.Equal("(New)", Label(site, "lblOrderStatus"))
+        Assert.Equal("Order No. " & order.OrderID, site.Label("lblOrderID"))
+        Assert.Equal("(New)", site.Label("lblOrderStatus"))
         Assert.Contains("USB mouse", site.Html)
         Assert.Contains("600.00 rub.", site.Html)
-        Assert.Contains("Lenina 1", Label(site, "lblShipping"))
-        Assert.Contains("anna@example.com", Label(site, "lblBilling"))
-        Assert.Equal("Post", Label(site, "lblShippingMethod"))
-        Assert.Equal("Cash on delivery", Label(site, "lblPaymentType"))
-        Assert.Equal("1,200.00 rub.", Label(site, "lblTotalOrderPrice"))
-        Assert.Equal("+10.00 rub.", Label(site, "lblShippingPrice"))
-        Assert.Equal("1,210.00 rub.", Label(site, "lblTotalPrice"))
+        Assert.Contains("Lenina 1", site.Label("lblShipping"))
+        Assert.Contains("anna@example.com", site.Label("lblBilling"))
+        Assert.Equal("Post", site.Label("lblShippingMethod"))
+        Assert.Equal("Cash on delivery", site.Label("lblPaymentType"))
+        Assert.Equal("1,200.00 rub.", site.Label("lblTotalOrderPrice"))
+        Assert.Equal("+10.00 rub.", site.Label("lblShippingPrice"))
+        Assert.Equal("1,210.00 rub.", site.Label("lblTotalPrice"))
     End Sub
 
     <Fact>
-    Public Sub StatusChangeIsRefusedToAPlainAdminInDemoMode()
-        Dim site = SignIn("admin123")
-        site.Get("admin/ViewOrder.aspx?OrderID=" & order.OrderID)
-        site.Post(New Dictionary(Of String, String) From {{"cboOrderStatus", "3"}, {"chkSendConfirmation", "on"}}, "btnChangeStatus")
-        Assert.Equal("This function is not available in the demo version.", Label(site, "lblError"))
-        Assert.Equal(1, StatusOf(order.OrderID))
-    End Sub
-
-    <Fact>
-    Public Sub DebugAccountChangesTheStatus()
-        Dim site = SignIn("superadmin123")
+    Public Sub StatusChangeIsSavedAndMailedToTheCustomer()
+        Dim site = New Site().SignIn()
         Try
             site.Get("admin/ViewOrder.aspx?OrderID=" & order.OrderID)
-            site.Post(New Dictionary(Of String, String) From {{"cboOrderStatus", "3"}}, "btnChangeStatus")
-            Assert.StartsWith("The order status has been changed to 'Shipped'.", Label(site, "lblInfo"))
-            Assert.Equal("(Shipped)", Label(site, "lblOrderStatus"))
+            site.Post(New Dictionary(Of String, String) From {{"cboOrderStatus", "3"}, {"chkSendConfirmation", "on"}}, "btnChangeStatus")
+            Assert.Equal("", site.Label("lblError"))
+            Assert.StartsWith("The order status has been changed to 'Shipped'.", site.Label("lblInfo"))
+            Assert.Equal("(Shipped)", site.Label("lblOrderStatus"))
             Assert.Equal(3, StatusOf(order.OrderID))
+            Assert.Contains(Db.Mails(), Function(m) m.To = "anna@example.com" AndAlso m.Subject = "Your order has been changed" AndAlso
+                                m.Body.Contains("order " & order.OrderID & " is now: Shipped"))
         Finally
             Db.Scalar("UPDATE [Order].[Order] SET OrderStatusID = 1 WHERE OrderID = @p0", order.OrderID)
         End Try
@@ -161,13 +143,13 @@ Public Class AdminOrdersTests
 
     <Fact>
     Public Sub OrderStatusIsRenamedOnTheStatusPage()
-        Dim site = SignIn("admin123")
+        Dim site = New Site().SignIn()
         site.Get("admin/ViewOrderStatus.aspx")
         Assert.Contains("<td>Shipped</td>", site.Html)
         Try
             site.Post(New Dictionary(Of String, String) From {{"__EVENTARGUMENT", "Edit$2"}}, eventTarget:="ctl00$ContentPlaceHolder1$GridView2")
             Dim box = Regex.Match(site.Html, "<input type=""text"" value=""Shipped"" name=""([^""]*)""").Groups(1).Value
-            site.Post(New Dictionary(Of String, String) From {{box, "Sent"}}, eventTarget:=Target(site, "GridView2\$ctl\d+\$ctl\d+"))
+            site.Post(New Dictionary(Of String, String) From {{box, "Sent"}}, eventTarget:=site.Target("GridView2\$ctl\d+\$ctl\d+"))
             Assert.Contains("<td>Sent</td>", site.Html)
             Assert.Equal("Sent", CStr(Db.Scalar("SELECT StatusName FROM [Order].[OrderStatus] WHERE OrderStatusID = 3")))
         Finally
@@ -177,17 +159,17 @@ Public Class AdminOrdersTests
 
     <Fact>
     Public Sub NotificationAddressIsSavedAndGetsTheNextOrder()
-        Dim address = PlacedOrder.Unique() & "@example.com"
-        Dim site = SignIn("admin123")
+        Dim address = Db.Unique() & "@example.com"
+        Dim site = New Site().SignIn()
         site.Get("admin/OrderNotification.aspx")
-        site.Post(New Dictionary(Of String, String), eventTarget:=Target(site, "LinkButton1"))
-        site.Post(Notification(site, "", address), eventTarget:=Target(site, "DetailsView1\$ctl\d+"))
-        Assert.Equal("Поле ""Имя"" не заполнено!", Label(site, "Message"))
-        site.Post(Notification(site, "Manager", ""), eventTarget:=Target(site, "DetailsView1\$ctl\d+"))
-        Assert.Equal("Поле ""Почтовый адрес"" не заполнено!", Label(site, "Message"))
-        site.Post(Notification(site, "Manager", address), eventTarget:=Target(site, "DetailsView1\$ctl\d+"))
+        site.Post(New Dictionary(Of String, String), eventTarget:=site.Target("LinkButton1"))
+        site.Post(Notification(site, "", address), eventTarget:=site.Target("DetailsView1\$ctl\d+"))
+        Assert.Equal("Поле ""Имя"" не заполнено!", site.Label("Message"))
+        site.Post(Notification(site, "Manager", ""), eventTarget:=site.Target("DetailsView1\$ctl\d+"))
+        Assert.Equal("Поле ""Почтовый адрес"" не заполнено!", site.Label("Message"))
+        site.Post(Notification(site, "Manager", address), eventTarget:=site.Target("DetailsView1\$ctl\d+"))
         Dim id = CInt(Db.Scalar("SELECT ID FROM [Settings].[SMSModule] WHERE Adress = @p0", address))
-        Dim buyer = PlacedOrder.Unique()
+        Dim buyer = Db.Unique()
         Try
             Assert.Contains(address, site.Html)
             Dim selects = Regex.Matches(site.Html, "GridView2&#39;,&#39;(Select\$\d+)")
@@ -195,19 +177,19 @@ Public Class AdminOrdersTests
             site.Post(New Dictionary(Of String, String) From {{"__EVENTARGUMENT", "Edit$0"}}, eventTarget:="ctl00$ContentPlaceHolder1$DetailsView1")
             Dim fields = Notification(site, "Head manager", address)
             fields(Regex.Match(site.Html, "type=""checkbox""[^>]*name=""([^""]*DetailsView1\$ctl\d+)""").Groups(1).Value) = "on"
-            site.Post(fields, eventTarget:=Target(site, "DetailsView1\$ctl\d+"))
+            site.Post(fields, eventTarget:=site.Target("DetailsView1\$ctl\d+"))
             Assert.Equal("Head manager", CStr(Db.Scalar("SELECT Name FROM [Settings].[SMSModule] WHERE ID = @p0", id)))
             Assert.True(CBool(Db.Scalar("SELECT OnSendOrder FROM [Settings].[SMSModule] WHERE ID = @p0", id)))
 
             Dim shopper = PlacedOrder.Register(buyer)
             PlacedOrder.PlaceOrder(shopper, CInt(Db.Scalar("SELECT ID FROM [Customers].[Customer] WHERE Login = @p0", buyer)))
-            Assert.Contains("To: " & address, MailLog())
+            Assert.Contains(Db.Mails(), Function(m) m.To.Contains(address))
         Finally
             Db.Scalar("DELETE FROM [Settings].[SMSModule] WHERE ID = @p0", id)
             Dim buyerID = Db.Scalar("SELECT ID FROM [Customers].[Customer] WHERE Login = @p0", buyer)
             If buyerID IsNot Nothing Then
                 Dim placed = Db.Scalar("SELECT MAX(OrderID) FROM [Order].[Order] WHERE CustomerID = @p0", buyerID)
-                If placed IsNot DBNull.Value Then PlacedOrder.DeleteOrder(CInt(placed))
+                If placed IsNot DBNull.Value Then Db.DeleteOrder(CInt(placed))
                 PlacedOrder.DeleteCustomer(CInt(buyerID))
             End If
         End Try
@@ -217,7 +199,7 @@ Public Class AdminOrdersTests
 
     <Fact>
     Public Sub CustomerSearchFindsTheCustomerByLoginAndName()
-        Dim site = SignIn("admin123")
+        Dim site = New Site().SignIn()
         site.Get("admin/CustomerSelect.aspx")
         site.Post(New Dictionary(Of String, String) From {{"txtLogin", order.Login}}, "btnSearch")
         Assert.Equal({order.Login}, Customers(site))
@@ -229,71 +211,58 @@ Public Class AdminOrdersTests
 
     <Fact>
     Public Sub CustomerViewShowsDataContactsAndOrders()
-        Dim site = SignIn("admin123")
+        Dim site = New Site().SignIn()
         site.Get("admin/CustomerSelect.aspx")
         site.Post(New Dictionary(Of String, String) From {{"txtLogin", order.Login}}, "btnSearch")
-        site.Post(New Dictionary(Of String, String) From {{"txtLogin", order.Login}}, eventTarget:=Target(site, "lnkCustomer"))
+        site.Post(New Dictionary(Of String, String) From {{"txtLogin", order.Login}}, eventTarget:=site.Target("lnkCustomer"))
         Assert.EndsWith("/admin/ViewCustomer.aspx", site.Url.AbsolutePath)
-        Assert.Equal(order.Login, Label(site, "lblLogin"))
-        Assert.Equal(CStr(Db.Scalar("SELECT FirstName FROM [Customers].[Customer] WHERE ID = @p0", order.CustomerID)), Input(site, "txtFirstName"))
-        Assert.Equal("anna@example.com", Input(site, "txtEmail"))
-        site.Post(New Dictionary(Of String, String), eventTarget:=Target(site, "llbAddressBook"))
+        Assert.Equal(order.Login, site.Label("lblLogin"))
+        Assert.Equal(CStr(Db.Scalar("SELECT FirstName FROM [Customers].[Customer] WHERE ID = @p0", order.CustomerID)), site.Input("txtFirstName"))
+        Assert.Equal("anna@example.com", site.Input("txtEmail"))
+        site.Post(New Dictionary(Of String, String), eventTarget:=site.Target("llbAddressBook"))
         Assert.Contains("Lenina 1", site.Html)
-        site.Post(New Dictionary(Of String, String), eventTarget:=Target(site, "llbOrderHistory"))
+        site.Post(New Dictionary(Of String, String), eventTarget:=site.Target("llbOrderHistory"))
         Assert.Equal({order.OrderID}, Orders(site))
         site.Post(New Dictionary(Of String, String), eventTarget:=OrderLink(site, order.OrderID))
         Assert.EndsWith("/admin/ViewOrder.aspx", site.Url.AbsolutePath)
-        Assert.Equal("Order No. " & order.OrderID, Label(site, "lblOrderID"))
+        Assert.Equal("Order No. " & order.OrderID, site.Label("lblOrderID"))
     End Sub
 
     <Fact>
-    Public Sub CustomerChangesAreRefusedToAPlainAdminInDemoMode()
-        Dim site = SignIn("admin123")
-        site.Get("admin/ViewCustomer.aspx?CustomerID=" & order.CustomerID)
-        site.Post(CommonInfo("Refused", "anna@example.com"), "btnChangeCommonInfo")
-        Assert.Equal("Данный функционал не доступен в демо версии", Label(site, "Message"))
-        Assert.NotEqual("Refused", CStr(Db.Scalar("SELECT FirstName FROM [Customers].[Customer] WHERE ID = @p0", order.CustomerID)))
-        site.Post(New Dictionary(Of String, String), eventTarget:=Target(site, "llbAddressBook"))
-        site.Post(New Dictionary(Of String, String), "btnAddNewContact")
-        Assert.Equal("Данный функционал не доступен в демо версии", Label(site, "Message"))
-    End Sub
-
-    <Fact>
-    Public Sub DebugAccountSavesTheCustomerDataAndPutsHimBackInTheDefaultGroup()
+    Public Sub CustomerDataIsSavedAndTheCustomerPutBackInTheDefaultGroup()
         Dim group = CInt(Db.Scalar("INSERT INTO [Customers].[CustomerGroup] (GroupName, GroupDiscount, OfferListID) VALUES ('Wholesale', 5, 6); SELECT SCOPE_IDENTITY()"))
         Try
             Db.Scalar("UPDATE [Customers].[Customer] SET CustomerGroupID = @p0 WHERE ID = @p1", group, order.CustomerID)
-            Dim search = SignIn("admin123")
-            search.Get("admin/CustomerSelect.aspx")
-            search.Post(New Dictionary(Of String, String) From {{"txtLogin", order.Login}}, "btnSearch")
-            Assert.Empty(Customers(search))
-
-            Dim site = SignIn("superadmin123")
+            Dim site = New Site().SignIn()
+            site.Get("admin/CustomerSelect.aspx")
+            site.Post(New Dictionary(Of String, String) From {{"txtLogin", order.Login}}, "btnSearch")
+            Assert.Empty(Customers(site))
             site.Get("admin/ViewCustomer.aspx?CustomerID=" & order.CustomerID)
             site.Post(CommonInfo("Annette", "annette@example.com"), "btnChangeCommonInfo")
-            Assert.StartsWith("Пользователь успешно сохранен", Label(site, "lblMessage"))
+            Assert.StartsWith("Пользователь успешно сохранен", site.Label("lblMessage"))
             Assert.Equal("Annette", CStr(Db.Scalar("SELECT FirstName FROM [Customers].[Customer] WHERE ID = @p0", order.CustomerID)))
             Assert.Equal("annette@example.com", CStr(Db.Scalar("SELECT Email FROM [Customers].[Customer] WHERE ID = @p0", order.CustomerID)))
             Assert.Equal(1, CInt(Db.Scalar("SELECT CustomerGroupID FROM [Customers].[Customer] WHERE ID = @p0", order.CustomerID)))
-            search.Post(New Dictionary(Of String, String) From {{"txtLogin", order.Login}}, "btnSearch")
-            Assert.Equal({order.Login}, Customers(search))
+            site.Get("admin/CustomerSelect.aspx")
+            site.Post(New Dictionary(Of String, String) From {{"txtLogin", order.Login}}, "btnSearch")
+            Assert.Equal({order.Login}, Customers(site))
         Finally
             Db.Scalar("UPDATE [Customers].[Customer] SET FirstName = 'Anna', Email = 'anna@example.com', CustomerGroupID = 1 WHERE ID = @p0; DELETE FROM [Customers].[CustomerGroup] WHERE CustomerGroupID = @p1", order.CustomerID, group)
         End Try
     End Sub
 
     <Fact>
-    Public Sub DebugAccountSetsThePasswordOnlyWhenBothBoxesMatch()
+    Public Sub CustomerPasswordIsSetOnlyWhenBothBoxesMatch()
         Dim before = CStr(Db.Scalar("SELECT Password FROM [Customers].[Customer] WHERE ID = @p0", order.CustomerID))
         Try
-            Dim site = SignIn("superadmin123")
+            Dim site = New Site().SignIn()
             site.Get("admin/ViewCustomer.aspx?CustomerID=" & order.CustomerID)
-            site.Post(New Dictionary(Of String, String), eventTarget:=Target(site, "llbChangePassword"))
+            site.Post(New Dictionary(Of String, String), eventTarget:=site.Target("llbChangePassword"))
             site.Post(New Dictionary(Of String, String) From {{"txtNewPassword", "newpass1"}, {"txtNewPasswordConfirm", "newpass2"}}, "btnChangePassword")
-            Assert.Equal("Пароли не совпадают", Label(site, "lblMessageChangePassword"))
+            Assert.Equal("Пароли не совпадают", site.Label("lblMessageChangePassword"))
             Assert.Equal(before, CStr(Db.Scalar("SELECT Password FROM [Customers].[Customer] WHERE ID = @p0", order.CustomerID)))
             site.Post(New Dictionary(Of String, String) From {{"txtNewPassword", "newpass1"}, {"txtNewPasswordConfirm", "newpass1"}}, "btnChangePassword")
-            Assert.Equal("Пароль успешно изменен", Label(site, "lblMessageChangePassword"))
+            Assert.Equal("Пароль успешно изменен", site.Label("lblMessageChangePassword"))
             Assert.Equal(PlacedOrder.Hash("newpass1"), CStr(Db.Scalar("SELECT Password FROM [Customers].[Customer] WHERE ID = @p0", order.CustomerID)))
         Finally
             Db.Scalar("UPDATE [Customers].[Customer] SET Password = @p0 WHERE ID = @p1", before, order.CustomerID)
@@ -301,10 +270,10 @@ Public Class AdminOrdersTests
     End Sub
 
     <Fact>
-    Public Sub DebugAccountAddsEditsMakesDefaultAndDeletesContacts()
-        Dim site = SignIn("superadmin123")
+    Public Sub CustomerContactsAreAddedEditedMadeDefaultAndDeleted()
+        Dim site = New Site().SignIn()
         site.Get("admin/ViewCustomer.aspx?CustomerID=" & order.CustomerID)
-        site.Post(New Dictionary(Of String, String), eventTarget:=Target(site, "llbAddressBook"))
+        site.Post(New Dictionary(Of String, String), eventTarget:=site.Target("llbAddressBook"))
         site.Post(New Dictionary(Of String, String), "btnAddNewContact")
         site.Post(Contact("Office", "Str 2"), "btnAddChangeContact")
         Dim office = CStr(Db.Scalar("SELECT ID FROM [Customers].[CustomerContact] WHERE CustomerID = @p0 AND Name = 'Office'", order.CustomerID))
@@ -312,7 +281,7 @@ Public Class AdminOrdersTests
         Try
             Assert.Contains("Str 2", site.Html)
             site.Post(New Dictionary(Of String, String) From {{"CustomerContacts", office}}, "btnEditContact")
-            Assert.Equal("Office", Input(site, "txtContactName"))
+            Assert.Equal("Office", site.Input("txtContactName"))
             Dim edited = Contact("Office", "Str 3")
             edited("CustomerContacts") = office
             site.Post(edited, "btnAddChangeContact")
@@ -330,14 +299,14 @@ Public Class AdminOrdersTests
 
     <Fact>
     Public Sub CustomerIsDeletedFromTheSearchList()
-        Dim login = PlacedOrder.Unique()
+        Dim login = Db.Unique()
         PlacedOrder.Register(login)
         Dim id = CInt(Db.Scalar("SELECT ID FROM [Customers].[Customer] WHERE Login = @p0", login))
         Try
-            Dim site = SignIn("admin123")
+            Dim site = New Site().SignIn()
             site.Get("admin/CustomerSelect.aspx")
             site.Post(New Dictionary(Of String, String) From {{"txtLogin", login}}, "btnSearch")
-            site.Post(New Dictionary(Of String, String) From {{"txtLogin", login}}, eventTarget:=Target(site, "lnkDelete"))
+            site.Post(New Dictionary(Of String, String) From {{"txtLogin", login}}, eventTarget:=site.Target("lnkDelete"))
             Assert.Empty(Customers(site))
             Assert.Equal(0, CInt(Db.Scalar("SELECT COUNT(*) FROM [Customers].[Customer] WHERE ID = @p0", id)))
             Assert.Equal(0, CInt(Db.Scalar("SELECT COUNT(*) FROM [Customers].[CustomerContact] WHERE CustomerID = @p0", id)))
@@ -347,13 +316,6 @@ Public Class AdminOrdersTests
     End Sub
 
     ' Steps the tests share
-
-    Private Shared Function SignIn(password As String) As Site
-        Dim site As New Site()
-        site.Get("Design1/admin.aspx")
-        site.Post(New Dictionary(Of String, String) From {{"txtPassword", password}}, "btnLogIn")
-        Return site
-    End Function
 
     ''' <summary>The order numbers a DataList of orders shows.</summary>
     Private Shared Function Orders(site As Site) As Integer()
@@ -391,33 +353,5 @@ Public Class AdminOrdersTests
     Private Shared Function Contact(name As String, address As String) As Dictionary(Of String, String)
         Return New Dictionary(Of String, String) From {{"txtContactName", name}, {"cboCountry", "Germany"}, {"txtContactCity", "Berlin"},
             {"txtContactAddress", address}, {"txtContactPhone", "555"}, {"txtContactEmail", "office@example.com"}}
-    End Function
-
-    ''' <summary>The postback target of the first link whose control ID matches (a pattern).</summary>
-    Private Shared Function Target(site As Site, id As String) As String
-        Return Regex.Match(site.Html, "__doPostBack\(&#39;([^&]*\$" & id & ")&#39;,&#39;&#39;\)").Groups(1).Value
-    End Function
-
-    ''' <summary>The text, without tags, of the page element whose ID ends with the given control ID.</summary>
-    Private Shared Function Label(site As Site, id As String) As String
-        Dim m = Regex.Match(site.Html, "<(\w+)[^>]*\bid=""[^""]*ContentPlaceHolder1_" & id & """[^>]*>(.*?)</\1>", RegexOptions.Singleline)
-        Return If(m.Success, WebUtility.HtmlDecode(Regex.Replace(m.Groups(2).Value, "<[^>]+>", "")).Trim(), "")
-    End Function
-
-    Private Shared Function Input(site As Site, id As String) As String
-        Dim m = Regex.Match(site.Html, "<input\b[^>]*\bid=""[^""]*_" & id & """[^>]*>")
-        Dim value = Regex.Match(m.Value, "\bvalue=""([^""]*)""")
-        Return WebUtility.HtmlDecode(value.Groups(1).Value)
-    End Function
-
-    ''' <summary>The start command's SMTP log (run/mail.log).</summary>
-    Private Shared Function MailLog() As String
-        Dim dir = New DirectoryInfo(AppContext.BaseDirectory)
-        While Not File.Exists(Path.Combine(dir.FullName, "start.sh"))
-            dir = dir.Parent
-        End While
-        Using reader As New StreamReader(New FileStream(Path.Combine(dir.FullName, "run", "mail.log"), FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
-            Return reader.ReadToEnd()
-        End Using
     End Function
 End Class

@@ -12,18 +12,9 @@ End Class
 <Collection("Storefront settings")>
 Public Class StorefrontBrowsingTests
 
-    ''' <summary>The postback target of the link whose call names the control ID (and the argument, when given).</summary>
-    Private Shared Function Target(site As Site, id As String, Optional argument As String = "") As String
-        Return Regex.Match(WebUtility.HtmlDecode(site.Html), "__doPostBack\('([^']*\$" & id & ")','" & Regex.Escape(argument) & "'\)").Groups(1).Value
-    End Function
-
     ''' <summary>A log file RalleNia.Debug writes under web/App_Data/errlog.</summary>
     Private Shared Function Log(name As String) As String
-        Dim dir = New DirectoryInfo(AppContext.BaseDirectory)
-        While Not Directory.Exists(Path.Combine(dir.FullName, "web", "App_Data"))
-            dir = dir.Parent
-        End While
-        Dim file = Path.Combine(dir.FullName, "web", "App_Data", "errlog", name)
+        Dim file = Path.Combine(Db.Folder, "web", "App_Data", "errlog", name)
         Return If(IO.File.Exists(file), IO.File.ReadAllText(file), "")
     End Function
 
@@ -81,7 +72,7 @@ Public Class StorefrontBrowsingTests
         Dim firstPage = Regex.Matches(site.Html, "Details.aspx\?ProductID=(IDP\d+)['""]").Select(Function(m) m.Groups(1).Value).Distinct().ToList()
         Assert.Equal(2, firstPage.Count)
         Assert.Contains("1-2 из 3", site.Html)
-        site.Post(New Dictionary(Of String, String), eventTarget:=Target(site, "llbNext"))
+        site.Post(New Dictionary(Of String, String), eventTarget:=site.Target("llbNext"))
         Dim secondPage = Regex.Matches(site.Html, "Details.aspx\?ProductID=(IDP\d+)['""]").Select(Function(m) m.Groups(1).Value).Distinct().ToList()
         Assert.Single(secondPage)
         Assert.DoesNotContain(secondPage(0), firstPage)
@@ -134,7 +125,7 @@ Public Class StorefrontBrowsingTests
         site.Get("Design1/Details.aspx?ProductID=IDP0000003")
         site.Post(New Dictionary(Of String, String) From {{"txtLogin", "admin"}, {"txtPassword", "admin123"}}, "btnLogin")
         site.Get("Design1/Details.aspx?ProductID=IDP0000003")
-        site.Post(New Dictionary(Of String, String) From {{"__EVENTARGUMENT", "4"}}, eventTarget:=Target(site, "ThaiRating", "4"))
+        site.Post(New Dictionary(Of String, String) From {{"__EVENTARGUMENT", "4"}}, eventTarget:=site.Target("ThaiRating", "4"))
         Assert.Equal(4D, CDec(Db.Scalar("SELECT [Ratio] FROM [Catalog].[Product] WHERE [ID] = @p0", "IDP0000003")))
         Assert.Equal(1, CInt(Db.Scalar("SELECT COUNT(*) FROM [Catalog].[Ratio] WHERE [ProductID] = @p0 AND [ClientName] = @p1", "IDP0000003", "admin")))
         ' The vote is taken: the stars show it and take no second one.

@@ -1,5 +1,3 @@
-Imports System.IO
-Imports System.Text
 Imports System.Text.RegularExpressions
 Imports Xunit
 
@@ -19,34 +17,34 @@ Public Class StorefrontCustomerTests
     Public Sub BasketAddChangeAndRemoveLines()
         Dim site As New Site()
         site.Get("Design1/Catalog.aspx?CategoryID=ID10000003")
-        site.Post(New Dictionary(Of String, String), eventTarget:=Target(site, "lbtnAdd"))
+        site.Post(New Dictionary(Of String, String), eventTarget:=site.Target("lbtnAdd"))
         Assert.EndsWith("ShoppingCart.aspx", site.Url.AbsolutePath)
         Assert.Contains("USB mouse", site.Html)
         Assert.Matches("id=""[^""]*aBackToCatalog""[^>]*href=""[^""]*Catalog.aspx\?CategoryID=ID10000003", site.Html)
-        Assert.Contains("600.00 rub.", Label(site, "lblTotalOrderPrice"))
+        Assert.Contains("600.00 rub.", site.Label("lblTotalOrderPrice"))
 
-        site.Post(New Dictionary(Of String, String) From {{"txtAmount", "3"}}, eventTarget:=Target(site, "llbChangeAmount"))
-        Assert.Contains("1,800.00 rub.", Label(site, "lblTotalOrderPrice"))
-        Assert.Equal("3", Label(site, "lblItemsOrdered"))
+        site.Post(New Dictionary(Of String, String) From {{"txtAmount", "3"}}, eventTarget:=site.Target("llbChangeAmount"))
+        Assert.Contains("1,800.00 rub.", site.Label("lblTotalOrderPrice"))
+        Assert.Equal("3", site.Label("lblItemsOrdered"))
 
-        site.Post(New Dictionary(Of String, String) From {{"txtAmount", "-2"}}, eventTarget:=Target(site, "llbChangeAmount"))
-        Assert.Equal("3", Label(site, "lblItemsOrdered"))
+        site.Post(New Dictionary(Of String, String) From {{"txtAmount", "-2"}}, eventTarget:=site.Target("llbChangeAmount"))
+        Assert.Equal("3", site.Label("lblItemsOrdered"))
 
-        site.Post(New Dictionary(Of String, String) From {{"txtAmount", "3"}}, eventTarget:=Target(site, "llbDeleteItem"))
+        site.Post(New Dictionary(Of String, String) From {{"txtAmount", "3"}}, eventTarget:=site.Target("llbDeleteItem"))
         Assert.DoesNotContain("USB mouse", site.Html)
-        Assert.Equal("0", Label(site, "lblItemsOrdered"))
+        Assert.Equal("0", site.Label("lblItemsOrdered"))
 
         AddToBasket(site, Mouse)
         site.Get("Design1/ShoppingCart.aspx")
-        site.Post(New Dictionary(Of String, String) From {{"txtAmount", "0"}}, eventTarget:=Target(site, "llbChangeAmount"))
+        site.Post(New Dictionary(Of String, String) From {{"txtAmount", "0"}}, eventTarget:=site.Target("llbChangeAmount"))
         Assert.DoesNotContain("USB mouse", site.Html)
 
         AddToBasket(site, Mouse)
         AddToBasket(site, Laptop)
         site.Get("Design1/ShoppingCart.aspx")
-        Assert.Contains("45,600.00 rub.", Label(site, "lblTotalOrderPrice"))
-        site.Post(New Dictionary(Of String, String), eventTarget:=Target(site, "lblClearBasket"))
-        Assert.Equal("0", Label(site, "lblItemsOrdered"))
+        Assert.Contains("45,600.00 rub.", site.Label("lblTotalOrderPrice"))
+        site.Post(New Dictionary(Of String, String), eventTarget:=site.Target("lblClearBasket"))
+        Assert.Equal("0", site.Label("lblItemsOrdered"))
     End Sub
 
     <Fact>
@@ -64,7 +62,7 @@ Public Class StorefrontCustomerTests
         Assert.EndsWith("ShoppingCart.aspx", second.Url.AbsolutePath)
         Assert.Contains("USB mouse", second.Html)
         Assert.Contains("Laptop 14", second.Html)
-        Assert.Contains("merged", Label(second, "lblOrderMerged"))
+        Assert.Contains("merged", second.Label("lblOrderMerged"))
         Assert.Equal(1, CInt(Db.Scalar("SELECT Quantity FROM [Order].[TempOrder] WHERE CustomerID = @p0 AND ProductID = @p1", id, Mouse)))
     End Sub
 
@@ -74,9 +72,9 @@ Public Class StorefrontCustomerTests
     Public Sub RegistrationStoresCustomerMailsHimAndSignsHimIn()
         Dim site As New Site()
         Dim login = Register(site)
-        Assert.Contains("Hello Tester Anna", Label(site, "lblHelloUser"))
+        Assert.Contains("Hello Tester Anna", site.Label("lblHelloUser"))
         Assert.Equal("anna@example.com", CStr(Db.Scalar("SELECT Email FROM [Customers].[Customer] WHERE Login = @p0", login)))
-        Dim sent = Mails().Where(Function(m) m.Body.Contains("Login: " & login)).ToList()
+        Dim sent = Db.Mails().Where(Function(m) m.Body.Contains("Login: " & login)).ToList()
         Assert.Contains(sent, Function(m) m.To = "anna@example.com" AndAlso m.Body.Contains("Password: secret1"))
         Assert.Contains(sent, Function(m) m.To = "shop@localhost")
     End Sub
@@ -85,11 +83,11 @@ Public Class StorefrontCustomerTests
     Public Sub RegistrationRefusesMismatchedPasswordAndTakenLogin()
         Dim site As New Site()
         site.Get("Design1/Registration.aspx")
-        site.Post(RegistrationFields("x" & Unique(), "secret1", "secret2"), "btnRegister")
-        Assert.Contains("Password diffrent", Label(site, "lblError"))
+        site.Post(RegistrationFields("x" & Db.Unique(), "secret1", "secret2"), "btnRegister")
+        Assert.Contains("Password diffrent", site.Label("lblError"))
 
         site.Post(RegistrationFields("admin", "secret1", "secret1"), "btnRegister")
-        Assert.Contains("Login is busy", Label(site, "lblError"))
+        Assert.Contains("Login is busy", site.Label("lblError"))
         Assert.Equal(1, CInt(Db.Scalar("SELECT COUNT(*) FROM [Customers].[Customer] WHERE Login = @p0", "admin")))
     End Sub
 
@@ -101,11 +99,11 @@ Public Class StorefrontCustomerTests
         site.Post(New Dictionary(Of String, String) From {{"ctl00$txtLogin", ""}, {"ctl00$txtPassword", ""}}, "ctl00$btnLogin")
         Assert.Matches("id=""[^""]*lblRequeriedLogin""[^>]*>\*<", site.Html)
         site.Post(New Dictionary(Of String, String) From {{"ctl00$txtLogin", login}, {"ctl00$txtPassword", "wrong"}}, "ctl00$btnLogin")
-        Assert.Contains("Wrong password", Label(site, "lblWrongPassword"))
-        Assert.Empty(Label(site, "lblHelloUser"))
+        Assert.Contains("Wrong password", site.Label("lblWrongPassword"))
+        Assert.Empty(site.Label("lblHelloUser"))
 
         SignIn(site, login, "secret1")
-        Assert.Contains("Hello Tester Anna", Label(site, "lblHelloUser"))
+        Assert.Contains("Hello Tester Anna", site.Label("lblHelloUser"))
 
         ' The remember-me cookie (login and password hash) signs a new visitor in on his first page.
         Dim hash = CStr(Db.Scalar("SELECT Password FROM [Customers].[Customer] WHERE Login = @p0", login))
@@ -114,9 +112,9 @@ Public Class StorefrontCustomerTests
             Assert.Contains("Hello Tester Anna", client.GetStringAsync(Site.Root & "Design1/Feedback.aspx").Result)
         End Using
 
-        site.Post(New Dictionary(Of String, String), eventTarget:=Target(site, "btnSignOut"))
+        site.Post(New Dictionary(Of String, String), eventTarget:=site.Target("btnSignOut"))
         site.Get("Design1/Feedback.aspx")
-        Assert.Empty(Label(site, "lblHelloUser"))
+        Assert.Empty(site.Label("lblHelloUser"))
         Assert.Contains("btnLogin", site.Html)
     End Sub
 
@@ -127,10 +125,10 @@ Public Class StorefrontCustomerTests
         Dim site As New Site()
         Dim login = Register(site)
         site.Get("Design1/MyAccount.aspx")
-        Assert.Contains(login, Label(site, "lblLogin"))
+        Assert.Contains(login, site.Label("lblLogin"))
         site.Post(New Dictionary(Of String, String) From {{"txtFirstName", "Maria"}, {"txtLastName", "Tester"}, {"txtContacts", ""}, {"ContentPlaceHolder1$txtEmail", "maria@example.com"}}, "btnChangeCommonInfo")
         Assert.Equal("Maria", CStr(Db.Scalar("SELECT FirstName FROM [Customers].[Customer] WHERE Login = @p0", login)))
-        Assert.Contains("Hello Tester Maria", Label(site, "lblHelloUser"))
+        Assert.Contains("Hello Tester Maria", site.Label("lblHelloUser"))
 
         AddContact(site)
         Assert.Contains("Lenina 1", site.Html)
@@ -138,17 +136,17 @@ Public Class StorefrontCustomerTests
                      CStr(Db.Scalar("SELECT BaseContact FROM [Customers].[Customer] WHERE Login = @p0", login)))
 
         site.Get("Design1/MyAccount.aspx")
-        site.Post(New Dictionary(Of String, String), eventTarget:=Target(site, "llbChangePassword"))
+        site.Post(New Dictionary(Of String, String), eventTarget:=site.Target("llbChangePassword"))
         site.Post(PasswordFields("wrong", "newpass1", "newpass1"), "btnChangePassword")
-        Assert.Contains("Wrong old password", Label(site, "lblMessageChangePassword"))
+        Assert.Contains("Wrong old password", site.Label("lblMessageChangePassword"))
         site.Post(PasswordFields("secret1", "newpass1", "newpass2"), "btnChangePassword")
-        Assert.Contains("Password diffrent", Label(site, "lblMessageChangePassword"))
+        Assert.Contains("Password diffrent", site.Label("lblMessageChangePassword"))
         site.Post(PasswordFields("secret1", "newpass1", "newpass1"), "btnChangePassword")
-        Assert.Contains("Password saved", Label(site, "lblMessageChangePassword"))
+        Assert.Contains("Password saved", site.Label("lblMessageChangePassword"))
 
         Dim again As New Site()
         SignIn(again, login, "newpass1")
-        Assert.Contains("Hello Tester Maria", Label(again, "lblHelloUser"))
+        Assert.Contains("Hello Tester Maria", again.Label("lblHelloUser"))
     End Sub
 
     ' Checkout and order history (jobs 10 and 9)
@@ -171,20 +169,20 @@ Public Class StorefrontCustomerTests
             Assert.Equal("Post", CStr(Db.Scalar("SELECT ShippingMethod FROM [Order].[Order] WHERE OrderID = @p0", orderID)))
             Assert.Equal(2, CInt(Db.Scalar("SELECT Quantity FROM [Order].[OrderedCart] WHERE OrderID = @p0", orderID)))
             Assert.Equal(0, CInt(Db.Scalar("SELECT COUNT(*) FROM [Order].[TempOrder] WHERE CustomerID = @p0", CustomerID(login))))
-            Assert.Equal("0", Label(site, "lblItemsOrdered"))
-            Dim sent = Mails().Where(Function(m) m.Subject.EndsWith(" " & orderID)).ToList()
+            Assert.Equal("0", site.Label("lblItemsOrdered"))
+            Dim sent = Db.Mails().Where(Function(m) m.Subject.EndsWith(" " & orderID)).ToList()
             Assert.Contains(sent, Function(m) m.To.Contains("anna@example.com") AndAlso m.Body.Contains("Laptop 14"))
             Assert.Contains(sent, Function(m) m.To.Contains("shop@localhost"))
 
             site.Get("Design1/MyAccount.aspx?View=orderhistory")
-            site.Post(New Dictionary(Of String, String), eventTarget:=Target(site, "llbShowOrderDetails"))
-            Assert.Contains(CStr(orderID), Label(site, "lblOrderID"))
+            site.Post(New Dictionary(Of String, String), eventTarget:=site.Target("llbShowOrderDetails"))
+            Assert.Contains(CStr(orderID), site.Label("lblOrderID"))
             Assert.Contains("Laptop 14", site.Html)
-            Assert.Contains("-2,700.00 rub. (3", Label(site, "lblOrderDiscount"))
-            Assert.Equal("+210.00 rub.", Label(site, "lblShippingPrice"))
-            Assert.Equal("87,510.00 rub.", Label(site, "lblTotalPrice"))
+            Assert.Contains("-2,700.00 rub. (3", site.Label("lblOrderDiscount"))
+            Assert.Equal("+210.00 rub.", site.Label("lblShippingPrice"))
+            Assert.Equal("87,510.00 rub.", site.Label("lblTotalPrice"))
         Finally
-            DeleteOrder(orderID)
+            Db.DeleteOrder(orderID)
         End Try
     End Sub
 
@@ -205,10 +203,10 @@ Public Class StorefrontCustomerTests
             site.Post(New Dictionary(Of String, String) From {{"ShippingMethod", "1"}}, "btnNextToPaymentType")
             site.Post(New Dictionary(Of String, String) From {{"PaymentType", "Cash on delivery"}}, "btnNextToConfirmation")
             site.Post(New Dictionary(Of String, String), "btnConfirm")
-            Assert.Contains("полную версию", Label(site, "lblInfo"))
+            Assert.Contains("полную версию", site.Label("lblInfo"))
             Assert.Equal(before, CInt(Db.Scalar("SELECT COUNT(*) FROM [Order].[Order]")))
         Finally
-            filler.ForEach(AddressOf DeleteOrder)
+            filler.ForEach(AddressOf Db.DeleteOrder)
         End Try
     End Sub
 
@@ -230,7 +228,7 @@ Public Class StorefrontCustomerTests
             site.Get("Design1/GoToPayment.aspx")
             Assert.DoesNotContain("paypal.com", site.Html)
         Finally
-            DeleteOrder(orderID)
+            Db.DeleteOrder(orderID)
         End Try
     End Sub
 
@@ -243,19 +241,19 @@ Public Class StorefrontCustomerTests
         Dim orderID = PlaceOrder(site, login, "2", "Invoice", {{"txtCompnayName", "Horns and Hooves"}, {"txtINN", "7701234567"}})
         Try
             site.Get("Design1/Bill2.aspx")
-            Assert.Equal(CStr(orderID), Label(site, "lblOrderID"))
-            Assert.Equal("Horns and Hooves", Label(site, "lblBayerCompany"))
-            Assert.Equal("7701234567", Label(site, "lblBayerINN"))
-            Assert.Equal("900.00 rub.", Label(site, "lblTotalPriceToPay"))
-            Assert.Equal("Demo Bank", Label(site, "lblBank"))
+            Assert.Equal(CStr(orderID), site.Label("lblOrderID"))
+            Assert.Equal("Horns and Hooves", site.Label("lblBayerCompany"))
+            Assert.Equal("7701234567", site.Label("lblBayerINN"))
+            Assert.Equal("900.00 rub.", site.Label("lblTotalPriceToPay"))
+            Assert.Equal("Demo Bank", site.Label("lblBank"))
 
             site.Get("Design1/Bill.aspx")
-            Assert.Equal(CStr(orderID), Label(site, "lblOrderID"))
-            Assert.Contains("Anna Tester", Label(site, "lblcustomer"))
-            Assert.Equal("600.00 rub.", Label(site, "lblsum"))
-            Assert.Equal("044500001", Label(site, "lblBIK"))
+            Assert.Equal(CStr(orderID), site.Label("lblOrderID"))
+            Assert.Contains("Anna Tester", site.Label("lblcustomer"))
+            Assert.Equal("600.00 rub.", site.Label("lblsum"))
+            Assert.Equal("044500001", site.Label("lblBIK"))
         Finally
-            DeleteOrder(orderID)
+            Db.DeleteOrder(orderID)
         End Try
     End Sub
 
@@ -263,29 +261,29 @@ Public Class StorefrontCustomerTests
 
     <Fact>
     Public Sub SubscribeActivateAndUnsubscribeWithReason()
-        Dim email = Unique() & "@example.com"
+        Dim email = Db.Unique() & "@example.com"
         Dim site As New Site()
         site.Get("Design1/Subscribe.aspx")
         site.Post(New Dictionary(Of String, String) From {{"ContentPlaceHolder1$txtEmail", "not-an-address"}}, "btnSubscribe")
         Assert.Equal(0, CInt(Db.Scalar("SELECT COUNT(*) FROM [dbo].[Subscribe] WHERE Email = @p0", "not-an-address")))
 
         site.Post(New Dictionary(Of String, String) From {{"ContentPlaceHolder1$txtEmail", email}}, "btnSubscribe")
-        Assert.Contains("Reg success", Label(site, "lblInfo"))
-        Dim code = Regex.Match(Mails().Last(Function(m) m.To.Contains(email)).Body, "Subscribe\.aspx\?ID=(\d+)").Groups(1).Value
+        Assert.Contains("Reg success", site.Label("lblInfo"))
+        Dim code = Regex.Match(Db.Mails().Last(Function(m) m.To.Contains(email)).Body, "Subscribe\.aspx\?ID=(\d+)").Groups(1).Value
         site.Get("Design1/Subscribe.aspx?ID=" & code)
-        Assert.Equal("Activated", Label(site, "lblActivated"))
+        Assert.Equal("Activated", site.Label("lblActivated"))
         Assert.True(CBool(Db.Scalar("SELECT [Enable] FROM [dbo].[Subscribe] WHERE Email = @p0", email)))
 
         site.Get("Design1/Subscribe.aspx?EmailToSubscribe=" & email)
-        Assert.Contains("Email already reg", Label(site, "lblError"))
+        Assert.Contains("Email already reg", site.Label("lblError"))
 
         site.Get("Design1/SubscribeDeactivate.aspx")
         site.Post(New Dictionary(Of String, String) From {{"txtEmailAdress", email}, {"txtDeactivateReason", "Too many letters " & email}}, "btnDeactivate")
-        Assert.Contains("Email sent", Label(site, "lblDeactivateReason"))
+        Assert.Contains("Email sent", site.Label("lblDeactivateReason"))
         Assert.Equal(1, CInt(Db.Scalar("SELECT COUNT(*) FROM [dbo].[SubscribeDeactivateReason] WHERE MessageText LIKE @p0", "%" & email)))
-        code = Regex.Match(Mails().Last(Function(m) m.To.Contains(email)).Body, "SubscribeDeactivate\.aspx\?ID=(\d+)").Groups(1).Value
+        code = Regex.Match(Db.Mails().Last(Function(m) m.To.Contains(email)).Body, "SubscribeDeactivate\.aspx\?ID=(\d+)").Groups(1).Value
         site.Get("Design1/SubscribeDeactivate.aspx?ID=" & code)
-        Assert.Equal("Activated", Label(site, "lblUnregSubscribeResult"))
+        Assert.Equal("Activated", site.Label("lblUnregSubscribeResult"))
         Assert.Equal(0, CInt(Db.Scalar("SELECT COUNT(*) FROM [dbo].[Subscribe] WHERE Email = @p0", email)))
     End Sub
 
@@ -293,16 +291,16 @@ Public Class StorefrontCustomerTests
 
     <Fact>
     Public Sub FeedbackIsMailedToShopAndNeedsItsFields()
-        Dim subject = "Question " & Unique()
+        Dim subject = "Question " & Db.Unique()
         Dim site As New Site()
         site.Get("Design1/Feedback.aspx")
         site.Post(FeedbackFields("", subject), "btnSend")
         Assert.Contains("btnSend", site.Html)
-        Assert.DoesNotContain(Mails(), Function(m) m.Subject.StartsWith(subject))
+        Assert.DoesNotContain(Db.Mails(), Function(m) m.Subject.StartsWith(subject))
 
         site.Post(FeedbackFields("Anna", subject), "btnSend")
-        Assert.Contains("Message sent", Label(site, "lblMessage"))
-        Dim mail = Mails().Last(Function(m) m.Subject.StartsWith(subject))
+        Assert.Contains("Message sent", site.Label("lblMessage"))
+        Dim mail = Db.Mails().Last(Function(m) m.Subject.StartsWith(subject))
         Assert.Contains("shop@localhost", mail.To)
         Assert.Contains("Where is my parcel?", mail.Body)
     End Sub
@@ -311,38 +309,34 @@ Public Class StorefrontCustomerTests
 
     <Fact>
     Public Sub DiscussionPostNeedsTheFormCheckCodeAndIsMailed()
-        Dim text = "Good mouse " & Unique()
+        Dim text = "Good mouse " & Db.Unique()
         Dim site As New Site()
         site.Get("Design1/Details.aspx?ProductID=" & Mouse & "&View=discuss")
         site.Post(New Dictionary(Of String, String) From {{"txtPOSTName", "Anna"}, {"txtPOSTText", text}, {"txtValid1", "1"}}, "btnPOSTSend")
-        Assert.Contains("Wrong code", Label(site, "LabelValid_ask"))
+        Assert.Contains("Wrong code", site.Label("LabelValid_ask"))
         Assert.Equal(0, CInt(Db.Scalar("SELECT COUNT(*) FROM [Catalog].[ProductDiscussion] WHERE [Text] = @p0", text)))
 
-        site.Post(New Dictionary(Of String, String) From {{"txtPOSTName", "Anna"}, {"txtPOSTText", text}, {"txtValid1", Label(site, "ValidShield1")}}, "btnPOSTSend")
+        site.Post(New Dictionary(Of String, String) From {{"txtPOSTName", "Anna"}, {"txtPOSTText", text}, {"txtValid1", site.Label("ValidShield1")}}, "btnPOSTSend")
         Assert.Equal(1, CInt(Db.Scalar("SELECT COUNT(*) FROM [Catalog].[ProductDiscussion] WHERE [Text] = @p0 AND ProductID = @p1", text, Mouse)))
         Assert.Contains(text, site.Html)
-        Assert.Contains(Mails(), Function(m) m.To.Contains("shop@localhost") AndAlso m.Body.Contains(text))
+        Assert.Contains(Db.Mails(), Function(m) m.To.Contains("shop@localhost") AndAlso m.Body.Contains(text))
     End Sub
 
     <Fact>
     Public Sub ProductQuestionNeedsItsFieldsAndIsMailed()
-        Dim text = "Is it wireless? " & Unique()
+        Dim text = "Is it wireless? " & Db.Unique()
         Dim site As New Site()
         site.Get("Design1/Details.aspx?ProductID=" & Mouse & "&View=question")
-        site.Post(New Dictionary(Of String, String) From {{"txtQuesName", ""}, {"txtQuesEmail", "anna@example.com"}, {"txtQuesText", text}, {"txtValid_question", Label(site, "ValidShield_Question")}}, "Button1")
+        site.Post(New Dictionary(Of String, String) From {{"txtQuesName", ""}, {"txtQuesEmail", "anna@example.com"}, {"txtQuesText", text}, {"txtValid_question", site.Label("ValidShield_Question")}}, "Button1")
         Assert.Contains("Button1", site.Html)
-        Assert.DoesNotContain(Mails(), Function(m) m.Body.Contains(text))
+        Assert.DoesNotContain(Db.Mails(), Function(m) m.Body.Contains(text))
 
-        site.Post(New Dictionary(Of String, String) From {{"txtQuesName", "Anna"}, {"txtQuesEmail", "anna@example.com"}, {"txtQuesText", text}, {"txtValid_question", Label(site, "ValidShield_Question")}}, "Button1")
+        site.Post(New Dictionary(Of String, String) From {{"txtQuesName", "Anna"}, {"txtQuesEmail", "anna@example.com"}, {"txtQuesText", text}, {"txtValid_question", site.Label("ValidShield_Question")}}, "Button1")
         Assert.Contains("Your question has been sent", site.Html)
-        Assert.Contains(Mails(), Function(m) m.To.Contains("shop@localhost") AndAlso m.Body.Contains(text) AndAlso m.Body.Contains("anna@example.com"))
+        Assert.Contains(Db.Mails(), Function(m) m.To.Contains("shop@localhost") AndAlso m.Body.Contains(text) AndAlso m.Body.Contains("anna@example.com"))
     End Sub
 
     ' Steps the jobs share
-
-    Private Shared Function Unique() As String
-        Return "t" & Guid.NewGuid().ToString("N").Substring(0, 10)
-    End Function
 
     Private Shared Function RegistrationFields(login As String, password As String, again As String) As Dictionary(Of String, String)
         Return New Dictionary(Of String, String) From {{"txtLogin", login}, {"txtPassword", password}, {"txtPasswordAgain", again},
@@ -351,7 +345,7 @@ Public Class StorefrontCustomerTests
 
     ''' <summary>Registers a new customer (password secret1) on the given site, which is then signed in.</summary>
     Private Shared Function Register(site As Site) As String
-        Dim login = Unique()
+        Dim login = Db.Unique()
         site.Get("Design1/Registration.aspx")
         site.Post(RegistrationFields(login, "secret1", "secret1"), "btnRegister")
         Return login
@@ -399,59 +393,5 @@ Public Class StorefrontCustomerTests
 
     Private Shared Function CustomerID(login As String) As Integer
         Return CInt(Db.Scalar("SELECT ID FROM [Customers].[Customer] WHERE Login = @p0", login))
-    End Function
-
-    Private Shared Sub DeleteOrder(orderID As Integer)
-        Db.Scalar("DELETE FROM [Order].[OrderedCart] WHERE OrderID = @p0; DELETE FROM [Order].[ShoppingCart] WHERE OrderID = @p0; DELETE FROM [Order].[Notification] WHERE OrderID = @p0; DELETE FROM [Order].[Order] WHERE OrderID = @p0", orderID)
-    End Sub
-
-    ''' <summary>The text of the element whose ID ends with the given control ID.</summary>
-    Private Shared Function Label(site As Site, id As String) As String
-        Dim m = Regex.Match(site.Html, "<(\w+)[^>]*\bid=""(?:[^""]*_)?" & id & """[^>]*>(.*?)</\1>", RegexOptions.Singleline)
-        Return If(m.Success, Net.WebUtility.HtmlDecode(m.Groups(2).Value).Trim(), "")
-    End Function
-
-    ''' <summary>The event target of the first link button whose ID ends with the given control ID.</summary>
-    Private Shared Function Target(site As Site, id As String) As String
-        Return Regex.Match(site.Html, "__doPostBack\((?:'|&#39;)([^'&]*\$" & id & ")(?:'|&#39;)").Groups(1).Value
-    End Function
-
-    Private Class Mail
-        Public [To] As String
-        Public Subject As String
-        Public Body As String
-    End Class
-
-    ''' <summary>The mails in the SMTP server's log (run/mail.log), headers and bodies decoded.</summary>
-    Private Shared Function Mails() As List(Of Mail)
-        Dim dir = New DirectoryInfo(AppContext.BaseDirectory)
-        While Not File.Exists(Path.Combine(dir.FullName, "start.sh"))
-            dir = dir.Parent
-        End While
-        Dim log As String
-        Using reader As New StreamReader(New FileStream(Path.Combine(dir.FullName, "run", "mail.log"), FileMode.Open, FileAccess.Read, FileShare.ReadWrite))
-            log = reader.ReadToEnd()
-        End Using
-        Dim result As New List(Of Mail)
-        For Each m As Match In Regex.Matches(log, "-+ MESSAGE FOLLOWS -+\r?\n(.*?)-+ END MESSAGE -+", RegexOptions.Singleline)
-            Dim lines = Regex.Matches(m.Groups(1).Value, "^b(['""])(.*)\1\r?$", RegexOptions.Multiline).Select(Function(l) l.Groups(2).Value).ToList()
-            Dim blank = lines.IndexOf("")
-            Dim headers = String.Join(vbLf, lines.Take(blank))
-            Dim body = String.Join(If(headers.Contains("base64"), "", vbLf), lines.Skip(blank + 1))
-            result.Add(New Mail With {
-                .To = Regex.Match(headers, "^To: (.*)$", RegexOptions.Multiline).Groups(1).Value,
-                .Subject = Decode(Regex.Match(headers, "^Subject: (.*)$", RegexOptions.Multiline).Groups(1).Value),
-                .Body = If(headers.Contains("base64"), Encoding.UTF8.GetString(Convert.FromBase64String(body)), body)})
-        Next
-        Return result
-    End Function
-
-    ''' <summary>Decodes the =?utf-8?Q?...?= and =?utf-8?B?...?= words of a mail header.</summary>
-    Private Shared Function Decode(header As String) As String
-        Return Regex.Replace(header, "=\?utf-8\?([QB])\?(.*?)\?=\s?", Function(w)
-            If w.Groups(1).Value = "B" Then Return Encoding.UTF8.GetString(Convert.FromBase64String(w.Groups(2).Value))
-            Dim bytes = Regex.Replace(w.Groups(2).Value.Replace("_", " "), "=([0-9A-F]{2})", Function(h) ChrW(Convert.ToInt32(h.Groups(1).Value, 16)))
-            Return Encoding.UTF8.GetString(bytes.Select(Function(c) CByte(AscW(c))).ToArray())
-        End Function, RegexOptions.IgnoreCase)
     End Function
 End Class
