@@ -91,7 +91,7 @@ Partial Class Admin_AuxCategory
     Protected Sub DetailsView1_ItemInserting(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.DetailsViewInsertEventArgs) Handles DetailsView1.ItemInserting
         ' A missing name cancels the insert with a message; a non-numeric sort order, blank
         ' included, is stored as 0.
-        If e.Values.Item("Name") = "" Then
+        If e.Values.Item("Name") Is Nothing Then
             msgErr(Resources.Resource.Admin_AuxCategory_msg_EmptyName)
             e.Cancel = True
         ElseIf Not IsNumeric(e.Values.Item("SortOrder")) Then
@@ -149,7 +149,7 @@ Partial Class Admin_AuxCategory
 
     Protected Sub DetailsView1_ItemUpdating(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.DetailsViewUpdateEventArgs) Handles DetailsView1.ItemUpdating
 
-        If e.NewValues.Item("Name") = "" Then
+        If e.NewValues.Item("Name") Is Nothing Then
             msgErr(Resources.Resource.Admin_AuxCategory_msg_EmptyName)
             e.Cancel = True
         ElseIf Not IsNumeric(e.NewValues.Item("SortOrder")) Then

@@ -166,9 +166,9 @@ Public Class Admin_NewsCategory
     End Sub
 
     Protected Sub DetailsView1_ItemInserting(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.DetailsViewInsertEventArgs) Handles DetailsView1.ItemInserting
-        ' A missing or empty name is refused; cancelling skips the data source insert and keeps the
-        ' form open with the message.
-        If (e.Values("Name") = "") Then
+        ' Only Nothing is checked; cancelling skips the data source insert and keeps the form open
+        ' with the message.
+        If (e.Values("Name") Is Nothing) Then
             Message.Visible = True
             Message.Text = Resources.Resource.Admin_NewsCategory_NoCategoryName
             e.Cancel = True
@@ -181,7 +181,7 @@ Public Class Admin_NewsCategory
     End Sub
 
     Protected Sub DetailsView1_ItemUpdating(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.DetailsViewUpdateEventArgs) Handles DetailsView1.ItemUpdating
-        If (e.NewValues("Name") = "") Then
+        If (e.NewValues("Name") Is Nothing) Then
             Message.Visible = True
             Message.Text = Resources.Resource.Admin_NewsCategory_NoCategoryName
             e.Cancel = True

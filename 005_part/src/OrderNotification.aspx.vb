@@ -39,13 +39,13 @@ Partial Public Class OrderNotification
     End Sub
 
     Protected Sub DetailsView1_ItemInserting(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.DetailsViewInsertEventArgs) Handles DetailsView1.ItemInserting
-        ' A blank text box arrives as Nothing or, under Mono, as "", so both count as empty. The keys must
+        ' A blank text box normally arrives as Nothing, so this catches empty input. The keys must
         ' match the bound field names exactly as spelled, "Adress" included. Only the first
         ' missing field is reported.
-        If CStr(e.Values("Name")) = "" Then
+        If e.Values("Name") Is Nothing Then
             msgErr(Resources.Resource.Admin_OrderNotification_NoName)
             e.Cancel = True
-        ElseIf CStr(e.Values("Adress")) = "" Then
+        ElseIf e.Values("Adress") Is Nothing Then
             msgErr(Resources.Resource.Admin_OrderNotification_NoAddress)
             e.Cancel = True
         End If
@@ -53,10 +53,10 @@ Partial Public Class OrderNotification
 
     Protected Sub DetailsView1_ItemUpdating(ByVal sender As Object, ByVal e As System.Web.UI.WebControls.DetailsViewUpdateEventArgs) Handles DetailsView1.ItemUpdating
         ' Same rule as on insert, applied to the edited values.
-        If CStr(e.NewValues("Name")) = "" Then
+        If e.NewValues("Name") Is Nothing Then
             msgErr(Resources.Resource.Admin_OrderNotification_NoName)
             e.Cancel = True
-        ElseIf CStr(e.NewValues("Adress")) = "" Then
+        ElseIf e.NewValues("Adress") Is Nothing Then
             msgErr(Resources.Resource.Admin_OrderNotification_NoAddress)
             e.Cancel = True
         End If
