@@ -102,6 +102,27 @@ Public Class StorefrontBrowsingTests
     End Sub
 
     <Fact>
+    Public Sub DetailsThumbnailShowsItsPhotoInTheMiddle()
+        Dim site As New Site()
+        site.Get("Design1/Details.aspx?ProductID=IDP0000001")
+        Dim thumbnail = Regex.Match(site.Html, "name=""([^""]*imgSmall)""[^>]*src=""[^""]*/2_xsmall.jpg""").Groups(1).Value
+        site.Post(New Dictionary(Of String, String) From {{thumbnail & ".x", "3"}, {thumbnail & ".y", "4"}})
+        Assert.Matches("imgMiddle"" src=""[^""]*/2_middle.jpg"" alt=""Side view"" onclick=""[^""]*/2_big.jpg", site.Html)
+    End Sub
+
+    <Fact>
+    Public Sub PrintableVersionShowsNamePhotoDescriptionPropertiesAndAddress()
+        Dim site As New Site()
+        site.Get("Design1/Details.aspx?ProductID=IDP0000001")
+        site.Get("Design1/" & Regex.Match(site.Html, "open_printable_version\(&#39;([^&]*)&#39;").Groups(1).Value)
+        Assert.Equal("Laptop 14""", site.Label("lblProductName"))
+        Assert.Contains("src=""../products_pictures/1_big.jpg""", site.Html)
+        Assert.Contains("14-inch screen, 8 GB memory", site.Label("lblDescription"))
+        Assert.Contains("<b>Screen size:</b> 14""", site.Html)
+        Assert.Equal("http://127.0.0.1:8080/Design1", site.Label("lblAddress"))
+    End Sub
+
+    <Fact>
     Public Sub DetailsShowsTheOfferPriceWithTheProductDiscount()
         Dim site As New Site()
         site.Get("Design1/Details.aspx?ProductID=IDP0000002")
@@ -121,15 +142,17 @@ Public Class StorefrontBrowsingTests
     Public Sub LoggedInCustomerRatesAProductOnce()
         Db.Scalar("DELETE FROM [Catalog].[Ratio] WHERE [ProductID] = @p0", "IDP0000003")
         Db.Scalar("UPDATE [Catalog].[Product] SET [Ratio] = 0 WHERE [ID] = @p0", "IDP0000003")
+        Db.Scalar("INSERT INTO [Catalog].[Ratio] ([ProductID], [ProductRatio], [ClientName]) VALUES (@p0, 5, 'another')", "IDP0000003")
         Dim site As New Site()
         site.Get("Design1/Details.aspx?ProductID=IDP0000003")
         site.Post(New Dictionary(Of String, String) From {{"txtLogin", "admin"}, {"txtPassword", "admin123"}}, "btnLogin")
         site.Get("Design1/Details.aspx?ProductID=IDP0000003")
-        site.Post(New Dictionary(Of String, String) From {{"__EVENTARGUMENT", "4"}}, eventTarget:=site.Target("ThaiRating", "4"))
-        Assert.Equal(4D, CDec(Db.Scalar("SELECT [Ratio] FROM [Catalog].[Product] WHERE [ID] = @p0", "IDP0000003")))
+        site.Post(New Dictionary(Of String, String) From {{"__EVENTARGUMENT", "2"}}, eventTarget:=site.Target("ThaiRating", "2"))
+        ' The average of 5 and 2, over integers as SQL Server takes it: 3.
+        Assert.Equal(3D, CDec(Db.Scalar("SELECT [Ratio] FROM [Catalog].[Product] WHERE [ID] = @p0", "IDP0000003")))
         Assert.Equal(1, CInt(Db.Scalar("SELECT COUNT(*) FROM [Catalog].[Ratio] WHERE [ProductID] = @p0 AND [ClientName] = @p1", "IDP0000003", "admin")))
         ' The vote is taken: the stars show it and take no second one.
-        Assert.Contains("(1 ", site.Html)
+        Assert.Contains("(2 ", site.Html)
         Assert.DoesNotContain("ThaiRating&#39;,&#39;", site.Html)
         Assert.DoesNotContain("ThaiRating','", site.Html)
     End Sub

@@ -149,6 +149,27 @@ Public Class StorefrontCustomerTests
         Assert.Contains("Hello Tester Maria", again.Label("lblHelloUser"))
     End Sub
 
+    <Fact>
+    Public Sub DeletingAContactMovesTheDefaultOnlyWhenItWasTheDefault()
+        Dim site As New Site()
+        Dim login = Register(site)
+        AddContact(site)
+        AddContact(site)
+        AddContact(site)
+        Dim first = CInt(Db.Scalar("SELECT MIN(ID) FROM [Customers].[CustomerContact] WHERE CustomerID = @p0", CustomerID(login)))
+        Dim ids = {first, CInt(Db.Scalar("SELECT MIN(ID) FROM [Customers].[CustomerContact] WHERE CustomerID = @p0 AND ID > @p1", CustomerID(login), first)),
+                   CInt(Db.Scalar("SELECT MAX(ID) FROM [Customers].[CustomerContact] WHERE CustomerID = @p0", CustomerID(login)))}.Select(Function(i) CStr(i)).ToArray()
+        Db.Scalar("UPDATE [Customers].[Customer] SET BaseContact = @p1 WHERE Login = @p0", login, ids(1))
+        ' A new session, so that the customer is read with that default.
+        site = New Site()
+        SignIn(site, login, "secret1")
+        site.Get("Design1/MyAccount.aspx?View=addressbook")
+        site.Post(New Dictionary(Of String, String) From {{"CustomerContacts", ids(2)}}, "btnDeleteContact")
+        Assert.Equal(ids(1), CStr(Db.Scalar("SELECT BaseContact FROM [Customers].[Customer] WHERE Login = @p0", login)))
+        site.Post(New Dictionary(Of String, String) From {{"CustomerContacts", ids(1)}}, "btnDeleteContact")
+        Assert.Equal(ids(0), CStr(Db.Scalar("SELECT BaseContact FROM [Customers].[Customer] WHERE Login = @p0", login)))
+    End Sub
+
     ' Checkout and order history (jobs 10 and 9)
 
     <Fact>
@@ -217,16 +238,22 @@ Public Class StorefrontCustomerTests
         Dim site As New Site()
         Dim login = Register(site)
         AddContact(site)
+        site.Post(New Dictionary(Of String, String) From {{"cboCurrency", "USD"}}, eventTarget:="cboCurrency")
         AddToBasket(site, Mouse)
         Dim orderID = PlaceOrder(site, login, "1", "PayPal")
         Try
             Assert.EndsWith("GoToPayment.aspx", site.Url.AbsolutePath)
             Assert.Contains("action='https://www.paypal.com/cgi-bin/webscr'", site.Html)
             Assert.Contains("value=""Order #" & orderID & """", site.Html)
-            Assert.Matches("name=amount value=600(\.00)?>", site.Html)
+            ' 600 rub. in the display currency the form names, at 30 rub. a dollar.
+            Assert.Matches("name=amount value=20(\.00)?>", site.Html)
+            Assert.Contains("name='currency_code' value=USD>", site.Html)
             Assert.Contains("Buy from PayPal", site.Html)
             site.Get("Design1/GoToPayment.aspx")
             Assert.DoesNotContain("paypal.com", site.Html)
+            ' The bill is in the bill module's currency, whatever the display currency was.
+            site.Get("Design1/Bill.aspx")
+            Assert.Equal("600.00 rub.", site.Label("lblsum"))
         Finally
             Db.DeleteOrder(orderID)
         End Try
@@ -245,6 +272,8 @@ Public Class StorefrontCustomerTests
             Assert.Equal("Horns and Hooves", site.Label("lblBayerCompany"))
             Assert.Equal("7701234567", site.Label("lblBayerINN"))
             Assert.Equal("900.00 rub.", site.Label("lblTotalPriceToPay"))
+            ' Prices include VAT: the sum in words is the sum to pay.
+            Assert.Contains("num2str('900', 'str')", site.Html)
             Assert.Equal("Demo Bank", site.Label("lblBank"))
 
             site.Get("Design1/Bill.aspx")
@@ -319,7 +348,14 @@ Public Class StorefrontCustomerTests
         site.Post(New Dictionary(Of String, String) From {{"txtPOSTName", "Anna"}, {"txtPOSTText", text}, {"txtValid1", site.Label("ValidShield1")}}, "btnPOSTSend")
         Assert.Equal(1, CInt(Db.Scalar("SELECT COUNT(*) FROM [Catalog].[ProductDiscussion] WHERE [Text] = @p0 AND ProductID = @p1", text, Mouse)))
         Assert.Contains(text, site.Html)
-        Assert.Contains(Db.Mails(), Function(m) m.To.Contains("shop@localhost") AndAlso m.Body.Contains(text))
+        Dim mail = Db.Mails().Last(Function(m) m.To.Contains("shop@localhost") AndAlso m.Body.Contains(text))
+        ' The mail's delete link deletes that message, and only once.
+        Dim link = Regex.Match(mail.Body, "http://127\.0\.0\.1:8080/(Design1/DeleteMessage\.aspx\?MessID=\w+)").Groups(1).Value
+        site.Get(link)
+        Assert.Equal("The message was deleted.", site.Label("lblResult"))
+        Assert.Equal(0, CInt(Db.Scalar("SELECT COUNT(*) FROM [Catalog].[ProductDiscussion] WHERE [Text] = @p0", text)))
+        site.Get(link)
+        Assert.StartsWith("No message was deleted", site.Label("lblResult"))
     End Sub
 
     <Fact>

@@ -14,6 +14,15 @@ Public Class TechDemosTests
     End Sub
 
     <Fact>
+    Public Sub DateButtonShowsTheMonthsFirstDayInTheBrowser()
+        Dim site As New Site()
+        site.Get("TechDemos/Default2.aspx")
+        site.Post(New Dictionary(Of String, String), "Button5")
+        Assert.EndsWith("/TechDemos/Default2.aspx", site.Url.AbsolutePath)
+        Assert.Contains("alert(""" & Date.Now.ToString("yyyy-MM-01") & """);", site.Html)
+    End Sub
+
+    <Fact>
     Public Sub LicenceDisplayShowsTheLicenceServersRefusal()
         Dim site As New Site()
         site.Get("TechDemos/lic.aspx")

@@ -793,7 +793,7 @@ Partial Class Details
 
                 MailParam.Author = txtPOSTName.Text
                 MailParam.DateString = Now.ToString
-                MailParam.DeleteLink = Session("ShopURL") & "/" & Session("ClientFolder") & "DeleteMessage.aspx?MessID=" & md5Hash
+                MailParam.DeleteLink = Session("ShopURL") & "/DeleteMessage.aspx?MessID=" & md5Hash
                 MailParam.Text = txtPOSTText.Text
 
                 strBodyMail = SendMail.BuildMail(MailParam)

@@ -195,7 +195,7 @@ Partial Class MyAccount
         SQLData.DeleteContact(CustomerContacts.SelectedValue)
         Dim RebaseContacts As Boolean = False
         For Each cc As CustomerContact.CustomerContactRow In DirectCast(Session("CustomerContacts"), System.Collections.IEnumerable)
-            If cc.ID = DirectCast(Session("Customer"), Customer.CustomerRow).BaseContact Then
+            If cc.ID = DirectCast(Session("Customer"), Customer.CustomerRow).BaseContact AndAlso cc.ID = CustomerContacts.SelectedValue Then
                 RebaseContacts = True
             End If
             If cc.ID = CustomerContacts.SelectedValue Then

@@ -833,7 +833,7 @@ Partial Class OrderConfirmation
                             strSubmitPaymentForm &= "<input type=hidden name=item_name value=""Order #" & OrderID & """> "
                             ' The amount is in the current currency, rounded to 2 decimals, and
                             ' currency_code is its ISO3 code.
-                            strSubmitPaymentForm &= "<input type=hidden name=amount value=" & Math.Round(Session("TotalPriceInteger"), 2) & ">"
+                            strSubmitPaymentForm &= "<input type=hidden name=amount value=" & Math.Round(Session("TotalPriceInteger") / Session("CurrentCurrencyRate"), 2) & ">"
                             strSubmitPaymentForm &= "<input type=hidden name=""return"" value=" & ConfigurationManager.AppSettings("PaymentSuccessURL") & ">"
                             strSubmitPaymentForm &= "<input type=hidden name='currency_code' value=" & Session("CurrentCurrency") & ">"
                             strSubmitPaymentForm &= "</form>"

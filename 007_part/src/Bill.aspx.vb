@@ -105,10 +105,9 @@ Public Class Bill
                 lblcustomer.Text &= ", " & Server.HtmlEncode(Convert.ToString(dr("BillingAddress")))
                 lblCustomer2.Text = lblcustomer.Text
 
-                ' Sum is converted by the order's rate, and OrderDiscount is a percentage of the
-                ' unconverted Sum. For example, Sum 1000, CurrencyValue 1 and OrderDiscount 5 give
-                ' 1000 - 50 = 950.
-                totalWithoutDisc = CDec(dr("Sum")) * CDec(dr("CurrencyValue")) - CDec(dr("Sum")) / 100 * CDec(dr("OrderDiscount"))
+                ' Sum is kept in the base currency, and OrderDiscount is a percentage of it. For
+                ' example, Sum 1000 and OrderDiscount 5 give 1000 - 50 = 950.
+                totalWithoutDisc = CDec(dr("Sum")) - CDec(dr("Sum")) / 100 * CDec(dr("OrderDiscount"))
 
 
             End While

@@ -108,14 +108,16 @@ Partial Public Class Bill2
                 End If
 
 
-		Dim totalNumber As Integer = Convert.ToInt32(Math.Floor(CDec(totalPriceSold + totalPriceSoldNDS)))
+		' The words and kopecks say the sum to pay, as lblTotalPriceToPay shows it.
+		Dim totalToPay As Decimal = If(ndsIncluded, totalPriceSold, totalPriceSold + totalPriceSoldNDS)
+		Dim totalNumber As Integer = Convert.ToInt32(Math.Floor(totalToPay))
 
 		Dim rottnum As Integer = 0
 		' A zero amount skips the substring step, which would fail on a string shorter than two
 		' characters.
 		If (totalPriceSold <> 0) Then
 		    ' Kopecks are the last two characters of the rounded amount, so 1234.56 gives 56.
-		    rottnum = CInt(CStr(Math.Round(totalPriceSold + totalPriceSoldNDS,2)).Substring(CStr(Math.Round(totalPriceSold + totalPriceSoldNDS,2)).Length-2,2))
+		    rottnum = CInt(CStr(Math.Round(totalToPay,2)).Substring(CStr(Math.Round(totalToPay,2)).Length-2,2))
 		Else
 		    rottnum = 0
 		End If

@@ -35,6 +35,11 @@ Public Class Engine
         Cn = New SqliteConnection("Data Source=" & file)
         Cn.Open()
         Cn.CreateFunction("tsql_conv", Function(a As Object()) Coerce(a(1), CStr(a(0))))
+        ' AVG as SQL Server takes it: over integers an integer (the quotient truncated), over other numbers a float
+        Cn.CreateAggregate(Of Object, Object(), Object)("tsql_avg", Nothing,
+            Function(acc, v) If(v Is Nothing OrElse TypeOf v Is DBNull, acc, If(acc Is Nothing, {Convert.ToDecimal(v, Inv), 1L, TypeOf v Is Long},
+                                {acc(0) + Convert.ToDecimal(v, Inv), acc(1) + 1L, acc(2) AndAlso TypeOf v Is Long})),
+            Function(acc) If(acc Is Nothing, Nothing, If(acc(2), CObj(CLng(Decimal.Truncate(acc(0) / acc(1)))), CObj(CDbl(acc(0) / acc(1))))))
         Exec("CREATE TABLE IF NOT EXISTS tsql_procs (name TEXT PRIMARY KEY, src TEXT)")
         If Not isNew Then Return
         Dim scripts = If(Name = "Shop", If(Directory.Exists(Path.Combine(Root, "db")), Directory.GetFiles(Path.Combine(Root, "db"), "*.sql"), {}),

@@ -413,6 +413,7 @@ Public Module TSql
                     End If
                     Select Case If(nx.Pu("("), u, "")
                         Case "ISNULL" : sb.Append("IFNULL")
+                        Case "AVG" : sb.Append("tsql_avg")
                         Case "LEN" : sb.Append("LENGTH")
                         Case "SUBSTRING" : sb.Append("SUBSTR")
                         Case "SCOPE_IDENTITY" : sb.Append("last_insert_rowid")

@@ -21,7 +21,7 @@
               <asp:UpdatePanel ID="UpdatePanelImage" runat="server">
                 <ContentTemplate>
                   <asp:ImageButton ID="imgMiddle" runat="server" AlternateText="" /><br />
-                  <asp:DataList ID="DataListPhotos" runat="server" RepeatColumns="4" RepeatDirection="Horizontal" Visible="false" OnItemCommand="DataListPhotos_ItemCommand">
+                  <asp:DataList ID="DataListPhotos" runat="server" EnableViewState="false" RepeatColumns="4" RepeatDirection="Horizontal" Visible="false" OnItemCommand="DataListPhotos_ItemCommand">
                     <ItemTemplate>
                       <asp:ImageButton ID="imgSmall" runat="server" CommandName="ChangeImage" CommandArgument='<%# Eval("ID") %>' ImageUrl='<%# Session["ClientIMGpath"] + "products_pictures/" + Eval("ID") + "_xsmall.jpg" %>' AlternateText='<%# Eval("Description") %>' ToolTip='<%# Eval("Description") %>' />
                     </ItemTemplate>
