@@ -105,6 +105,18 @@ Public Class AdminContentTests
     ' Info pages and their categories (job 30)
 
     <Fact>
+    Public Sub InfoPageLookupByAnIDThatIsNotANumberFindsNothing()
+        Dim site = New Site().SignIn()
+        site.Get("admin/AuxPage.aspx?ID=40x")
+        Assert.Equal("/admin/AuxPage.aspx", site.Url.AbsolutePath)
+        Assert.DoesNotContain("Pick up your order", site.Html)
+        site.Get("admin/AuxPage.aspx")
+        site.Post(New Dictionary(Of String, String) From {{"txtPageID", "abc"}}, "btnToGoAuxID")
+        Assert.Equal("/admin/AuxPage.aspx?ID=abc", site.Url.PathAndQuery)
+        Assert.DoesNotContain("Delivery", site.Html.Substring(site.Html.IndexOf("txtPageID")))
+    End Sub
+
+    <Fact>
     Public Sub InfoPageIsAddedShownOnViewAuxAndAnEmptyNameRefused()
         Const name = "Admin content test page"
         Dim site = New Site().SignIn()

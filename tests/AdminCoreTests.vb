@@ -42,6 +42,9 @@ Public Class AdminCoreTests
         Dim shopper As New Site()
         shopper.Get("admin/CommonSettings.aspx")
         Assert.EndsWith("/Design1/AccessDenied.aspx", shopper.Url.AbsolutePath)
+        ' The catalogue's category popup too, that would add a category.
+        shopper.Get("admin/m_Category.aspx?CategoryID=0")
+        Assert.EndsWith("/Design1/AccessDenied.aspx", shopper.Url.AbsolutePath)
 
         Dim admin = New Site().SignIn()
         Assert.DoesNotContain("SQLexec.aspx", admin.Html)
@@ -282,6 +285,36 @@ Public Class AdminCoreTests
             Db.DeleteOrder(order)
             Db.Scalar("DELETE FROM [Order].[TempOrder] WHERE CustomerID = 1")
             Db.Scalar("UPDATE [Settings].[PaymentModuleSettings] SET SettingValue = 'shop@localhost' WHERE ModuleID = 6; UPDATE [Settings].[PaymentModule] SET Enabled = @p0 WHERE ModuleID = 6", enabled)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub BillModuleSettingsAreSavedAndPrintedOnTheBill()
+        Dim site = New Site().SignIn()
+        Dim order = 0
+        Try
+            site.Post(New Dictionary(Of String, String) From {{"__EVENTARGUMENT", MenuItem(site, "Bill")}}, eventTarget:=site.Target("Menu1"))
+            Assert.EndsWith("/admin/PaymentMethods_Bill.aspx", site.Url.AbsolutePath)
+            Assert.Equal("Demo Bank", site.Input("txtBankName"))
+            site.Submit(New Dictionary(Of String, String) From {{"txtBankName", "Second Bank"}, {"txtBIK", "044500002"}}, "btnSave")
+            Assert.Equal("Second Bank", ModuleSetting(1, "Bank name"))
+            Assert.Equal("Demo Shop Ltd.", ModuleSetting(1, "Company name"))
+
+            ' The admin as a customer orders, and his bill names the new bank.
+            Dim shop = Customer()
+            shop.Get("Design1/OrderConfirmation.aspx")
+            shop.Post(New Dictionary(Of String, String), "btnNextToShippingMethod")
+            shop.Post(New Dictionary(Of String, String) From {{"ShippingMethod", "1"}}, "btnNextToPaymentType")
+            shop.Post(New Dictionary(Of String, String) From {{"PaymentType", "Cash on delivery"}}, "btnNextToConfirmation")
+            shop.Post(New Dictionary(Of String, String), "btnConfirm")
+            order = CInt(Db.Scalar("SELECT ISNULL(MAX(OrderID), 0) FROM [Order].[Order] WHERE CustomerID = 1"))
+            shop.Get("Design1/Bill.aspx")
+            Assert.Equal("Second Bank", shop.Label("lblBankName"))
+            Assert.Equal("044500002", shop.Label("lblBIK"))
+        Finally
+            Db.DeleteOrder(order)
+            Db.Scalar("DELETE FROM [Order].[TempOrder] WHERE CustomerID = 1")
+            Db.Scalar("UPDATE [Settings].[PaymentModuleSettings] SET SettingValue = 'Demo Bank' WHERE ModuleID = 1 AND SettingName = 'Bank name'; UPDATE [Settings].[PaymentModuleSettings] SET SettingValue = '044500001' WHERE ModuleID = 1 AND SettingName = 'BIK'")
         End Try
     End Sub
 

@@ -68,10 +68,10 @@
     </Fields>
   </asp:DetailsView>
   <asp:SqlDataSource ID="SqlDataSource2" runat="server" ConnectionString="<%$ ConnectionStrings:TallalinConnectionString %>"
-    SelectCommand="SELECT [AuxPageID], [PsyID], [AuxCategory], [PageName], [PageTitle], [PageText], [InternalName], [AuxMetaKeyWords], [AuxMetaKeyDescription], [IndexAtSiteMap], [SortOrder] FROM [Settings].[AuxPage] WHERE [PsyID] = @ID"
+    SelectCommand="SELECT [AuxPageID], [PsyID], [AuxCategory], [PageName], [PageTitle], [PageText], [InternalName], [AuxMetaKeyWords], [AuxMetaKeyDescription], [IndexAtSiteMap], [SortOrder] FROM [Settings].[AuxPage] WHERE CAST([PsyID] AS nvarchar(12)) = @ID"
     InsertCommand="INSERT INTO [Settings].[AuxPage] ([PsyID], [AuxCategory], [PageName], [PageTitle], [PageText], [InternalName], [AuxMetaKeyWords], [AuxMetaKeyDescription], [IndexAtSiteMap], [SortOrder], [ModifyDate]) VALUES (@PsyID, @AuxCategory, @PageName, @PageTitle, @PageText, @InternalName, @AuxMetaKeyWords, @AuxMetaKeyDescription, @IndexAtSiteMap, @SortOrder, GETDATE())"
     UpdateCommand="UPDATE [Settings].[AuxPage] SET [PsyID] = @PsyID, [AuxCategory] = @AuxCategory, [PageName] = @PageName, [PageTitle] = @PageTitle, [PageText] = @PageText, [InternalName] = @InternalName, [AuxMetaKeyWords] = @AuxMetaKeyWords, [AuxMetaKeyDescription] = @AuxMetaKeyDescription, [IndexAtSiteMap] = @IndexAtSiteMap, [SortOrder] = @SortOrder, [ModifyDate] = GETDATE() WHERE [AuxPageID] = @AuxPageID">
-    <SelectParameters><asp:QueryStringParameter Name="ID" QueryStringField="ID" Type="Int32" /></SelectParameters>
+    <SelectParameters><asp:QueryStringParameter Name="ID" QueryStringField="ID" Type="String" /></SelectParameters>
     <InsertParameters>
       <asp:Parameter Name="PsyID" Type="Int32" /><asp:Parameter Name="AuxCategory" Type="Int32" /><asp:Parameter Name="PageName" /><asp:Parameter Name="PageTitle" />
       <asp:Parameter Name="PageText" /><asp:Parameter Name="InternalName" /><asp:Parameter Name="AuxMetaKeyWords" /><asp:Parameter Name="AuxMetaKeyDescription" />

@@ -1,6 +1,6 @@
-<%@ Page Language="C#" AutoEventWireup="false" %>
+<%@ Page Language="C#" AutoEventWireup="false" Inherits="Admin_m_Category, 006_part" %>
 <%-- The catalogue master's popup for adding (?CategoryID=parent) and editing (?ID=category) a category.
-     The first commit has no code for this page; its work is done by the data source below. A new category
+     Its code refuses whoever is not the administrator; its work is done by the data source below. A new category
      gets the key 'ID1' + 7 digits of ID2, and is not added when a category of that name exists (as
      AdvCatalog.ManageCategory adds one only when Category_Exist finds none). --%>
 <!DOCTYPE html>
