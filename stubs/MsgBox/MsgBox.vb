@@ -11,9 +11,7 @@ Public Module WebMsgBox
     Public Function MsgBox(ByVal Prompt As Object, Optional ByVal Buttons As MsgBoxStyle = MsgBoxStyle.OkOnly, Optional ByVal Title As Object = Nothing) As MsgBoxResult
         Dim page = TryCast(HttpContext.Current?.Handler, Page)
         If page IsNot Nothing Then
-            Dim key = "MsgBox" & page.Items.Count
-            page.Items(key) = Prompt
-            page.ClientScript.RegisterStartupScript(GetType(WebMsgBox), key, "alert(" & HttpUtility.JavaScriptStringEncode(CStr(Prompt), True) & ");", True)
+            page.ClientScript.RegisterStartupScript(GetType(WebMsgBox), Guid.NewGuid().ToString(), "alert(" & HttpUtility.JavaScriptStringEncode(CStr(Prompt), True) & ");", True)
         End If
         Return MsgBoxResult.Ok
     End Function
