@@ -260,6 +260,25 @@ Public Class StorefrontCustomerTests
     End Sub
 
     <Fact>
+    Public Sub AuthorizeNetFormCarriesTheSumInTheDisplayCurrency()
+        Dim site As New Site()
+        Dim login = Register(site)
+        AddContact(site)
+        site.Post(New Dictionary(Of String, String) From {{"cboCurrency", "USD"}}, eventTarget:="cboCurrency")
+        AddToBasket(site, Mouse)
+        Db.Scalar("INSERT INTO [Order].[PaymentType] (Name, PaymentModuleID, Enabled, OrderIndex) VALUES ('Card online', 10, 1, 5)")
+        Dim orderID = 0
+        Try
+            orderID = PlaceOrder(site, login, "1", "Card online")
+            Assert.Matches("value=20(\.00)? name=x_amount>", site.Html)
+            Assert.Contains("value=USD name=x_currency_code>", site.Html)
+        Finally
+            Db.Scalar("DELETE FROM [Order].[PaymentType] WHERE Name = 'Card online'")
+            Db.DeleteOrder(orderID)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub BillsPrintTheOrderForPayer()
         Dim site As New Site()
         Dim login = Register(site)

@@ -963,7 +963,7 @@ Partial Class OrderConfirmation
                                 readerForOrder.Close()
                             End With
                             strSubmitPaymentForm &= "<input type=hidden value="
-                            strSubmitPaymentForm &= Math.Round(Session("TotalPriceInteger"), 2)
+                            strSubmitPaymentForm &= Math.Round(Session("TotalPriceInteger") / Session("CurrentCurrencyRate"), 2)
                             strSubmitPaymentForm &= " name=x_amount>"
                             strSubmitPaymentForm = strSubmitPaymentForm & "<INPUT type=hidden value=" & OrderID & " name=x_fp_sequence>"
                             strSubmitPaymentForm = strSubmitPaymentForm & "<INPUT type=hidden value=" & Now.ToFileTimeUtc() & "  name=x_fp_timestamp>"
