@@ -7,7 +7,7 @@ Public Class Culture
     Public Shared Sub InitializeCulture()
         Dim selectedCulture As String = CStr(HttpContext.Current.Session("Language"))
 
-        If selectedCulture IsNot Nothing Or selectedCulture <> "" Then
+        If selectedCulture IsNot Nothing AndAlso selectedCulture <> "" Then
             Thread.CurrentThread.CurrentUICulture = New CultureInfo(selectedCulture)
             ' Formatting needs a specific culture, so a neutral name such as "en" is expanded
             ' here.
