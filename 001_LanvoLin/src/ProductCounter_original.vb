@@ -29,7 +29,7 @@ Public Class ProductCounter_original
     ' счетчик сколько на самом деле продуктов лежит в каталоге данной ноде. 
     Private Function GetProductCount(CategoryID As String) As CategoryOffers
         Dim result As CategoryOffers = New CategoryOffers()
-        Dim con As SqlConnection = New SqlConnection(ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
+        Using con As SqlConnection = New SqlConnection(ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
         Dim resSale As Integer
         Dim resRent As Integer
         con.Open()
@@ -54,6 +54,7 @@ Public Class ProductCounter_original
             result.Rent = resRent
         End With
         con.Close()
+        End Using
         Return result
     End Function
 
@@ -70,7 +71,7 @@ Public Class ProductCounter_original
 
         ' Each level needs its own connection because the caller's reader is still open on its
         ' connection.
-        Dim con As SqlConnection = New SqlConnection(ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
+        Using con As SqlConnection = New SqlConnection(ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
         con.Open()
         Dim cmd As SqlCommand = New SqlCommand()
 
@@ -79,15 +80,17 @@ Public Class ProductCounter_original
             .CommandText = "SELECT ID FROM Catalog.Category WHERE ParentCategory = @ParentCategory"
             ' A null ID is sent as an empty string.
             .Parameters.AddWithValue("@ParentCategory", If(CategoryID, ""))
-            Dim dr As SqlDataReader = .ExecuteReader()
+            Using dr As SqlDataReader = .ExecuteReader()
             While (dr.Read())
                 categoryIDs.Add(CStr(dr("ID")))
                 GetCategoryParentIDs(CStr(dr("ID")))
             End While
             dr.Close()
+            End Using
         End With
 
         con.Close()
+        End Using
     End Sub
 
     Private Sub UpdateCategory(CategoryID As String, ProductCount As Integer)
@@ -111,21 +114,23 @@ Public Class ProductCounter_original
 
         Dim allCategories As List(Of String) = New List(Of String)()
 
-        Dim con As SqlConnection = New SqlConnection(ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
+        Using con As SqlConnection = New SqlConnection(ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
         con.Open()
         Dim cmd As SqlCommand = New SqlCommand()
 
         With cmd
             .Connection = con
             .CommandText = "SELECT * FROM [Catalog].[view_GetCategoryIDs]"
-            Dim dr As SqlDataReader = .ExecuteReader()
+            Using dr As SqlDataReader = .ExecuteReader()
             While (dr.Read())
                 allCategories.Add(CStr(dr("ID")))
             End While
 
             dr.Close()
+            End Using
         End With
         con.Close()
+        End Using
 
         For Each catId As String In allCategories
 
