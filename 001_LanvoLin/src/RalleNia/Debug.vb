@@ -81,6 +81,8 @@ Namespace RalleNia
             Return GetCurrentLogFilePath(errType) & GetCurrentLogFileName(errType)
         End Function
 
+        Private Shared ReadOnly logFileLock As New Object()
+
         Public Shared Sub AddStringToLog(ByVal strText As String, Optional ByVal LogType As enumLogType = enumLogType.logCustomHandledError)
             Dim strLines() As String
             Dim strDirectory As String
@@ -94,6 +96,7 @@ Namespace RalleNia
             End If
             ' The writer is closed before the file is read back, so the read includes the new line
             ' and the file is not held open.
+            SyncLock logFileLock
             Dim writer As StreamWriter = File.AppendText(strFilePath)
             writer.WriteLine(strText)
             writer.Flush()
@@ -115,6 +118,7 @@ Namespace RalleNia
                     sw.Close()
                 End Using
             End If
+            End SyncLock
         End Sub
 
         Protected Shared Function GetLogLineSize() As Integer
