@@ -421,6 +421,7 @@ Public Class SQLData
 
         Catch ex As Exception
             con.Close()
+            Throw
         End Try
 
     End Sub
@@ -805,6 +806,7 @@ Public Class SQLData
 
         Catch ex As Exception
             con.Close()
+            Throw
         End Try
 
     End Sub
@@ -834,6 +836,7 @@ Public Class SQLData
             con.Close()
         Catch ex As Exception
             con.Close()
+            Throw
         End Try
 
     End Sub
