@@ -11,6 +11,7 @@ Public Class SQLDataCustomize
     Public Shared Function GetRepairDescription(ByVal ProductID As String) As String
         Dim cn As New SqlConnection(ConfigurationManager.ConnectionStrings("AdvantConnectionString").ConnectionString)
         cn.Open()
+        Try
         Dim cmd As New SqlCommand
 
         With cmd
@@ -18,8 +19,8 @@ Public Class SQLDataCustomize
             .CommandText = "[Catalog].[sp_GetRepairDescription]"
             .CommandType = CommandType.StoredProcedure
             .Parameters.AddWithValue("@ProductID", ProductID)
-            Dim strReturnValue As String = .ExecuteScalar
-            cn.Close()
+            Dim objReturnValue As Object = .ExecuteScalar
+            Dim strReturnValue As String = If(IsDBNull(objReturnValue), Nothing, objReturnValue)
             ' When no row comes back, ExecuteScalar gives Nothing, which is turned into an empty
             ' string for callers.
             If strReturnValue Is Nothing Then
@@ -28,11 +29,15 @@ Public Class SQLDataCustomize
                 Return strReturnValue
             End If
         End With
+        Finally
+            cn.Close()
+        End Try
     End Function
 
     Public Shared Function GetLocationMap(ByVal ProductID As String) As String
         Dim cn As New SqlConnection(ConfigurationManager.ConnectionStrings("AdvantConnectionString").ConnectionString)
         cn.Open()
+        Try
         Dim cmd As New SqlCommand
 
         With cmd
@@ -40,19 +45,23 @@ Public Class SQLDataCustomize
             .CommandText = "[Catalog].[sp_GetLocationMap]"
             .CommandType = CommandType.StoredProcedure
             .Parameters.AddWithValue("@ProductID", ProductID)
-            Dim strReturnValue As String = .ExecuteScalar
-            cn.Close()
+            Dim objReturnValue As Object = .ExecuteScalar
+            Dim strReturnValue As String = If(IsDBNull(objReturnValue), Nothing, objReturnValue)
             If strReturnValue Is Nothing Then
                 Return ""
             Else
                 Return strReturnValue
             End If
         End With
+        Finally
+            cn.Close()
+        End Try
     End Function
 
     Public Shared Function GetPanoramPhotosCount(ByVal ProductID As String) As Integer
         Dim cn As New SqlConnection(ConfigurationManager.ConnectionStrings("AdvantConnectionString").ConnectionString)
         cn.Open()
+        Try
         Dim cmd As New SqlCommand
 
         With cmd
@@ -63,7 +72,6 @@ Public Class SQLDataCustomize
             ' The value is read as a string and converted to Integer on return, so text that is
             ' not a number throws.
             Dim strReturnValue As String = .ExecuteScalar
-            cn.Close()
             ' When no row comes back, the count is 0.
             If strReturnValue Is Nothing Then
                 Return 0
@@ -71,5 +79,8 @@ Public Class SQLDataCustomize
                 Return strReturnValue
             End If
         End With
+        Finally
+            cn.Close()
+        End Try
     End Function
 End Class
