@@ -14,7 +14,7 @@ Public Class SendMail
         Dim strErrMessage As String = ""
 
         Try
-            Dim client As New SmtpClient(smtpServer)
+            Using client As New SmtpClient(smtpServer)
             client.UseDefaultCredentials = False
             client.Credentials = New System.Net.NetworkCredential(login, password)
             client.DeliveryMethod = SmtpDeliveryMethod.Network
@@ -27,31 +27,35 @@ Public Class SendMail
 
                     sendTo += s + "; "
 
-                    Dim mail As New MailMessage(emailFrom, s, strSubject, strText)
+                    Using mail As New MailMessage(emailFrom, s, strSubject, strText)
                     mail.IsBodyHtml = IsBodyHtml
                     client.Send(mail)
+                    End Using
                 End If
             Next
 
-            sendTo.TrimEnd()
+            sendTo = sendTo.TrimEnd(";"c, " "c)
 
             Try
                 Dim appSettings As New System.Configuration.AppSettingsReader
                 Dim deb As String = CStr(appSettings.GetValue("MailDebug", GetType(String)))
                 If deb <> "" Then
                     strText = strText + String.Format("   [Отправленно по: {0}]", sendTo)
-                    Dim mail As New MailMessage(emailFrom, "maildebug@debug-host.example", "SiteDebug [" + deb + "]: " + strSubject, strText)
+                    Using mail As New MailMessage(emailFrom, "maildebug@debug-host.example", "SiteDebug [" + deb + "]: " + strSubject, strText)
                     mail.IsBodyHtml = IsBodyHtml
                     client.Send(mail)
+                    End Using
                 Else
                     strText = strText + String.Format("   [Отправленно по: {0}]", sendTo)
-                    Dim mail As New MailMessage(emailFrom, "maildebug@debug-host.example", "SiteDebug: " + strSubject, strText)
+                    Using mail As New MailMessage(emailFrom, "maildebug@debug-host.example", "SiteDebug: " + strSubject, strText)
                     mail.IsBodyHtml = IsBodyHtml
                     client.Send(mail)
+                    End Using
                 End If
             Catch ex As Exception
 
             End Try
+            End Using
 
             strErrMessage = "True"
 
@@ -67,7 +71,7 @@ Public Class SendMail
         Dim strErrMessage As String = ""
 
         Try
-            Dim client As New SmtpClient(smtpServer)
+            Using client As New SmtpClient(smtpServer)
 
             Dim sendTo As String = ""
 
@@ -76,31 +80,35 @@ Public Class SendMail
 
                     sendTo += s + "; "
 
-                    Dim mail As New MailMessage(emailFrom, s, strSubject, strText)
+                    Using mail As New MailMessage(emailFrom, s, strSubject, strText)
                     mail.IsBodyHtml = IsBodyHtml
                     client.Send(mail)
+                    End Using
                 End If
             Next
 
-            sendTo.TrimEnd()
+            sendTo = sendTo.TrimEnd(";"c, " "c)
 
             Try
                 Dim appSettings As New System.Configuration.AppSettingsReader
                 Dim deb As String = CStr(appSettings.GetValue("MailDebug", GetType(String)))
                 If deb <> "" Then
                     strText += String.Format("   [Отправленно по: {0}]", sendTo)
-                    Dim mail As New MailMessage(emailFrom, "maildebug@debug-host.example", "SiteDebug:" + strSubject, strText)
+                    Using mail As New MailMessage(emailFrom, "maildebug@debug-host.example", "SiteDebug:" + strSubject, strText)
                     mail.IsBodyHtml = IsBodyHtml
                     client.Send(mail)
+                    End Using
                 Else
                     strText += String.Format("   [Отправленно по: {0}]", sendTo)
-                    Dim mail As New MailMessage(emailFrom, deb, "SiteDebug:" + strSubject, strText)
+                    Using mail As New MailMessage(emailFrom, deb, "SiteDebug:" + strSubject, strText)
                     mail.IsBodyHtml = IsBodyHtml
                     client.Send(mail)
+                    End Using
                 End If
             Catch ex As Exception
 
             End Try
+            End Using
 
             strErrMessage = "True"
 
@@ -117,7 +125,7 @@ Public Class SendMail
         Try
 
 
-            Dim sqlConn As New SqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
+            Using sqlConn As New SqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
             Dim sqlCmd As SqlCommand
             sqlConn.Open()
 
@@ -137,6 +145,7 @@ Public Class SendMail
 
             End With
             sqlConn.Close()
+            End Using
 
             strBodyMessage = strMessageText.Replace("#NAME#", HttpUtility.HtmlEncode(clsParam.Name))
 
@@ -155,7 +164,7 @@ Public Class SendMail
         Try
 
 
-            Dim sqlConn As New SqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
+            Using sqlConn As New SqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
             Dim sqlCmd As SqlCommand
             sqlConn.Open()
 
@@ -176,6 +185,7 @@ Public Class SendMail
             End With
 
             sqlConn.Close()
+            End Using
 
             strBodyMessage = strBodyMessage.Replace("#FIRSTNAME#", HttpUtility.HtmlEncode(clsParam.FirstName))
             strBodyMessage = strBodyMessage.Replace("#LASTNAME#", HttpUtility.HtmlEncode(clsParam.LastName))
@@ -200,7 +210,7 @@ Public Class SendMail
         Try
 
 
-            Dim sqlConn As New SqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
+            Using sqlConn As New SqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
             Dim sqlCmd As SqlCommand
             sqlConn.Open()
 
@@ -221,6 +231,7 @@ Public Class SendMail
             End With
 
             sqlConn.Close()
+            End Using
 
             strBodyMessage = strBodyMessage.Replace("#LOGIN#", HttpUtility.HtmlEncode(clsParam.Login))
             strBodyMessage = strBodyMessage.Replace("#RECOVERYCODE#", clsParam.RecoveryCode)
@@ -243,7 +254,7 @@ Public Class SendMail
         Try
 
 
-            Dim sqlConn As New SqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
+            Using sqlConn As New SqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
             Dim sqlCmd As SqlCommand
             sqlConn.Open()
 
@@ -264,6 +275,7 @@ Public Class SendMail
             End With
 
             sqlConn.Close()
+            End Using
 
             strBodyMessage = strBodyMessage.Replace("#CUSTOMERCONTACTS#", clsParam.CustomerContacts)
             strBodyMessage = strBodyMessage.Replace("#SHIPPINGMETHOD#", clsParam.ShippingMethod)
@@ -291,7 +303,7 @@ Public Class SendMail
         Try
 
 
-            Dim sqlConn As New SqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
+            Using sqlConn As New SqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
             Dim sqlCmd As SqlCommand
             sqlConn.Open()
 
@@ -312,6 +324,7 @@ Public Class SendMail
             End With
 
             sqlConn.Close()
+            End Using
 
             strBodyMessage = strBodyMessage.Replace("#ORDERID#", clsParam.OrderID)
             strBodyMessage = strBodyMessage.Replace("#ORDERSTATUS#", clsParam.OrderStatus)
@@ -334,7 +347,7 @@ Public Class SendMail
         Try
 
 
-            Dim sqlConn As New SqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
+            Using sqlConn As New SqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
             Dim sqlCmd As SqlCommand
             sqlConn.Open()
 
@@ -355,6 +368,7 @@ Public Class SendMail
             End With
 
             sqlConn.Close()
+            End Using
 
             strBodyMessage = strBodyMessage.Replace("#LINK#", clsParam.Link)
 
@@ -374,7 +388,7 @@ Public Class SendMail
         Try
 
 
-            Dim sqlConn As New SqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
+            Using sqlConn As New SqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
             Dim sqlCmd As SqlCommand
             sqlConn.Open()
 
@@ -395,6 +409,7 @@ Public Class SendMail
             End With
 
             sqlConn.Close()
+            End Using
 
             strBodyMessage = strBodyMessage.Replace("#LINK#", clsParam.Link)
 
@@ -415,7 +430,7 @@ Public Class SendMail
         Try
 
 
-            Dim sqlConn As New SqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
+            Using sqlConn As New SqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
             Dim sqlCmd As SqlCommand
             sqlConn.Open()
 
@@ -436,6 +451,7 @@ Public Class SendMail
             End With
 
             sqlConn.Close()
+            End Using
 
             strBodyMessage = strBodyMessage.Replace("#SHOPURL#", clsParam.ShopUrl)
 
@@ -455,7 +471,7 @@ Public Class SendMail
         Try
 
 
-            Dim sqlConn As New SqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
+            Using sqlConn As New SqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
             Dim sqlCmd As SqlCommand
             sqlConn.Open()
 
@@ -476,6 +492,7 @@ Public Class SendMail
             End With
 
             sqlConn.Close()
+            End Using
 
             strBodyMessage = strBodyMessage.Replace("#AUTHOR#", HttpUtility.HtmlEncode(clsParam.Author))
             strBodyMessage = strBodyMessage.Replace("#DATE#", clsParam.DateString)
@@ -498,7 +515,7 @@ Public Class SendMail
         Try
 
 
-            Dim sqlConn As New SqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
+            Using sqlConn As New SqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
             Dim sqlCmd As SqlCommand
             sqlConn.Open()
 
@@ -519,6 +536,7 @@ Public Class SendMail
             End With
 
             sqlConn.Close()
+            End Using
 
             strBodyMessage = strBodyMessage.Replace("#AUTHOR#", HttpUtility.HtmlEncode(clsParam.Author))
             strBodyMessage = strBodyMessage.Replace("#DATE#", clsParam.DateString)
