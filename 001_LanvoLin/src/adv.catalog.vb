@@ -58,6 +58,9 @@ Public Class AdvCatalog
     ''' and otherwise do nothing.
     ''' </summary>
     Public Sub cnOpen()
+        If String.IsNullOrEmpty(cn.ConnectionString) Then
+            cn.ConnectionString = ConnectionString
+        End If
         cn.Open()
     End Sub
 
@@ -447,7 +450,7 @@ Public Class AdvCatalog
                     newCategoryID = Category_ConvertID(cmd1.ExecuteScalar())
                 Else
                     ' если нет записей
-                    newCategoryID = 1
+                    newCategoryID = Category_ConvertID(0)
                 End If
 
                 ' запись в базу
@@ -479,7 +482,7 @@ Public Class AdvCatalog
     End Function
     ''' <summary>
     ''' Uses the same ID scheme as Category_Insert_resID but returns only "Выполнено".
-    ''' ManageCategory ignores this result when it creates C1.
+    ''' ManageCategory returns this result in place of an ID when creating C1 fails.
     ''' </summary>
     Public Function Category_Insert(ByVal Name As String, ByVal CatalogID As Integer, ByVal ParentCategory As String, ByVal Description As String, ByVal Picture As Object, ByVal CategorySortOrder As Integer) As String
         If cnStatus() <> ConnectionState.Open Then
@@ -497,7 +500,7 @@ Public Class AdvCatalog
                     newCategoryID = Category_ConvertID(cmd1.ExecuteScalar())
                 Else
                     ' если нет записей
-                    newCategoryID = 1
+                    newCategoryID = Category_ConvertID(0)
                 End If
 
                 ' запись в базу
@@ -672,7 +675,10 @@ Public Class AdvCatalog
 
             ' создаем категорию C1
             If Not Category_Exist(C1) Then
-                Category_Insert(C1, 1, "0", "", DBNull.Value, 0)
+                Dim c1Result As String = Category_Insert(C1, 1, "0", "", DBNull.Value, 0)
+                If c1Result <> "Выполнено" Then
+                    Return c1Result
+                End If
             End If
 
             Dim cmd1 As SqlCommand = cmd
@@ -890,13 +896,12 @@ Public Class AdvCatalog
 
             Dim cmd1 As SqlCommand = cmd
             Try
-                cmd1.CommandText = "[Catalog].[sp_InsertSpecialOffer]"
+                cmd1.CommandText = "[Catalog].[sp_IsSpecialOffer]"
                 cmd1.CommandType = CommandType.StoredProcedure
                 cmd1.Parameters.Clear()
 
                 ' добавляем параметры
                 cmd1.Parameters.AddWithValue("@ProductID", ProductID)
-                cmd1.Parameters.AddWithValue("@SortOrder", SortOrder)
 
                 If CInt(cmd1.ExecuteScalar()) = 0 Then
                     Return False
