@@ -10,7 +10,7 @@ Public Class clsSettings
             myValue = CInt(appReader.GetValue("PageSize", GetType(Integer)))
             Return myValue
         Catch ex As Exception
-            Return ""
+            Return 0
         End Try
     End Function
 
@@ -24,7 +24,7 @@ Public Class clsSettings
             myValue = CInt(appReader.GetValue("OrderView_pageSize", GetType(Integer)))
             Return myValue
         Catch ex As Exception
-            Return ""
+            Return 0
         End Try
     End Function
 
