@@ -112,6 +112,7 @@ Partial Public Class AdvancedSearch
     ''' ImageButton or a LinkButton.
     ''' </summary>
     Protected Sub DataList_ItemCommand(ByVal source As Object, ByVal e As DataListCommandEventArgs)
+        msgErr(True)
         If e.CommandName = "AddItemImage" Then
             Try
                 ' Session("Basket") must already hold a BasketDataTable. Without one, the next
@@ -123,7 +124,7 @@ Partial Public Class AdvancedSearch
                 NewBasketRow.ProductID = CType(e.CommandSource, ImageButton).CommandArgument
                 NewBasketRow.ProductName = CType(e.Item.FindControl("lblProductName"), Label).Text
 
-                Dim cn As New SqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
+                Using cn As New SqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
                 Dim cmdShowData As New SqlCommand()
                 Dim drShowData As SqlDataReader
 
@@ -160,7 +161,7 @@ Partial Public Class AdvancedSearch
 
                     drShowData.Close()
                 End With
-                cn.Close()
+                End Using
 
                 Dim Updated As Boolean = False
                 ' Only the first row with the same ProductID is updated, so the basket holds one
@@ -213,7 +214,7 @@ Partial Public Class AdvancedSearch
                 NewBasketRow.ProductName = CType(e.Item.FindControl("lblProductName"), Label).Text
 
 
-                Dim cn As New SqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
+                Using cn As New SqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
                 Dim cmdShowData As New SqlCommand()
                 Dim drShowData As SqlDataReader
 
@@ -244,7 +245,7 @@ Partial Public Class AdvancedSearch
 
                     drShowData.Close()
                 End With
-                cn.Close()
+                End Using
 
                 Dim Updated As Boolean = False
                 For Each ItemRow As Basket.BasketRow In Session("Basket")
@@ -299,11 +300,11 @@ Partial Public Class AdvancedSearch
             With cmdShowData
                 cn.Open()
                 .Connection = cn
-                .CommandText = "SELECT COUNT(ID) FROM [Catalog].[Product]WHERE Name LIKE '%' + @ProductName + '%'"
+                .CommandText = "SELECT COUNT(ID) FROM [Catalog].[Product]WHERE Name LIKE '%' + @ProductName + '%' AND Enabled = 1"
                 .Parameters.AddWithValue("@ProductName", txtProductName.Text)
 
-                ' This count covers disabled products too, while the page loop below keeps only
-                ' Enabled rows. A page can therefore show fewer items than its range label states.
+                ' This count covers only enabled products, matching the page query below, so the
+                ' range label agrees with the items shown.
                 ViewState("TotalProductsInCategory") = .ExecuteScalar
 
                 ' With no matches, the navigation and count are hidden, but the page query still
@@ -333,7 +334,7 @@ Partial Public Class AdvancedSearch
                                         "Ratio, " & _
                                         "ShippingPrice, " & _
                                         "Size, " & _
-                                        "Weight FROM [Catalog].[Product] WHERE Name LIKE '%' + @ProductName + '%') "
+                                        "Weight FROM [Catalog].[Product] WHERE Name LIKE '%' + @ProductName + '%' AND Enabled = 1) "
                 .CommandText &= "SELECT * FROM dt WHERE RowNum BETWEEN @FirstRowNum and @LastRowNum"
                 ' These parameters are added to the same command, so the count query's
                 ' @ProductName is reused for the page query.
