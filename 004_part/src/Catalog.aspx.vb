@@ -489,6 +489,7 @@ Partial Class Catalog
             'Тут идет подсчет цен
             Dim anotherConnection As New SqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
             anotherConnection.Open()
+            Try
             ' Each product needs its own offer lookup and special-offer check on a second
             ' connection. The first connection still has the count command attached.
             For Each row As Products.ProductRow In dtProducts
@@ -542,7 +543,9 @@ Partial Class Catalog
                 End With
             Next
 
-            anotherConnection.Close()
+            Finally
+                anotherConnection.Close()
+            End Try
             '//////////////////////////////////////////////////////////////////////////////////////////////////////////////////
 
             dtProducts.DefaultView.Sort = ViewState("SortBy")
