@@ -33,6 +33,7 @@ Partial Public Class _Default
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         Try
+            msgErr(True)
             ' Response.Redirect ends the request with ThreadAbortException. The Catch below sees
             ' it, but the runtime raises it again at the end of the Catch, so the page still
             ' stops.
@@ -42,9 +43,8 @@ Partial Public Class _Default
 
             Dim sLocaleSetting As String = CStr(Session("Language"))
             ' This runs after InitializeCulture and overrides its culture for the rest of the
-            ' request. An empty string passes this test and gives the invariant culture; only
-            ' Nothing skips the switch.
-            If (Not sLocaleSetting Is Nothing) Or (sLocaleSetting <> "") Then
+            ' request. Nothing or an empty string skips the switch.
+            If (Not sLocaleSetting Is Nothing) And (sLocaleSetting <> "") Then
                 System.Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo(sLocaleSetting)
                 System.Threading.Thread.CurrentThread.CurrentCulture = Globalization.CultureInfo.CreateSpecificCulture(sLocaleSetting)
             End If
@@ -56,7 +56,7 @@ Partial Public Class _Default
                 Dim dt As New SpecialOffer.SpecialOfferDataTable
                 dt = SQLData.GetSpecialOffers()
 
-                Dim cn As New SqlClient.SqlConnection(ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
+                Using cn As New SqlClient.SqlConnection(ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
                 Dim cm As SqlClient.SqlCommand
 
                 cn.Open()
@@ -138,6 +138,7 @@ Partial Public Class _Default
                     Next
                 End With
                 cn.Close()
+                End Using
 
                 DataListSpecialOffers.DataSource = dt
                 DataListSpecialOffers.DataBind()
