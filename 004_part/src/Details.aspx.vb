@@ -207,6 +207,7 @@ Partial Class Details
                                 heightFirstPic = imgBitM.Height
                                 widthFirstPic = imgBitM.Width
                             End If
+                            imgBitM.Dispose()
                         Else
                             imgBitM = Nothing
                             drProductPhotoIDs.Height = 0
@@ -224,6 +225,7 @@ Partial Class Details
                                 heightFirstPic = imgBitM.Height
                                 widthFirstPic = imgBitM.Width
                             End If
+                            imgBitM.Dispose()
                         Else
                             imgBitM = Nothing
                             drProductPhotoIDs.Height = 0
@@ -510,6 +512,7 @@ Partial Class Details
     Private Sub GetOffer()
         Dim con As New SqlConnection(ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
         Dim com As SqlCommand
+        Try
         con.Open()
         com = New SqlCommand
 
@@ -558,7 +561,7 @@ Partial Class Details
                     pnlPriceWithDiscount.Visible = False
                 Else
                     lblOldPrice.Text = Format(product_sum, "##,##0.00") & " " & Session("CurrentCurrencyCode")
-                    lblPriceWithDiscount.Text = Format(Math.Round(product_sum - ((product_sum / 100) * CType(dr("Discount"), Decimal)), 2), "##,##0.00")
+                    lblPriceWithDiscount.Text = Format(Math.Round((dr("Price") - ((dr("Price") / 100) * Session("GroupDiscount")) - ((dr("Price") / 100) * dr("Discount"))) / curValue, 2), "##,##0.00")
                     lblCurCurrencyWithDiscount.Text = CType(Session("CurrentCurrencyCode"), String)
                     lblDiscount.Text = "Скидка " & dr("Discount") & "%"
                     pnlNormalPrice.Visible = False
@@ -581,7 +584,9 @@ Partial Class Details
             End If
         End With
 
+        Finally
         con.Close()
+        End Try
     End Sub
 
     Private Sub OnCurrencyChanged(ByVal sender As Object, ByVal e As EventArgs)
@@ -601,7 +606,12 @@ Partial Class Details
 
         Dim basketRow As Basket.BasketRow = basketTable.NewBasketRow()
 
-        basketRow.Amount = CType(Me.txtAmount.Text, Integer)
+        Dim amount As Integer
+        If Not Integer.TryParse(Me.txtAmount.Text, amount) OrElse amount <= 0 Then
+            msgErr(Resources.Resource.Client_Details_Error)
+            Return
+        End If
+        basketRow.Amount = amount
 
         basketRow.ProductID = Request.Item("ProductID")
 
@@ -618,6 +628,7 @@ Partial Class Details
         Dim rowExists As Boolean
         Dim rowToChange As Basket.BasketRow
 
+        Try
         With com
             .Connection = con
             .CommandText = "[Catalog].[sp_GetProductOfferByID]"
@@ -648,8 +659,9 @@ Partial Class Details
             'End getting price
             '------------
         End With
-
+        Finally
         con.Close()
+        End Try
 
         rowExists = False
 
