@@ -35,7 +35,7 @@ Partial Public Class Feedback
             Else
 
                 ' The subject is the typed subject plus " // " and the shop URL.
-                SendMail.SendMail(Session("MailProductDiscuss"), "" & txtSubject.Text & " // " & Session("ShopURL"), s & txtMessage.Text, True, Session("supportSMTPServer"), Session("supportLogin"), Session("supportPassword"), Session("supportEmail"))
+                SendMail.SendMail(Session("MailProductDiscuss"), "" & txtSubject.Text & " // " & Session("ShopURL"), s & Server.HtmlEncode(txtSenderName.Text) & " &lt;" & Server.HtmlEncode(txtEmail.Text) & "&gt;<br />" & txtMessage.Text, True, Session("supportSMTPServer"), Session("supportLogin"), Session("supportPassword"), Session("supportEmail"))
 
             End If
 
