@@ -29,7 +29,7 @@ Partial Class News
     Private Sub msgErr(ByVal messageText As String)
 
         lblError.Visible = True
-        lblError.Text = "<br/>" + messageText
+        lblError.Text = "<br/>" + Server.HtmlEncode(messageText)
 
     End Sub
     'âîçâðàùàåò ñîñòîÿíèå ïàíåëè
