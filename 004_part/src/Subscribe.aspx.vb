@@ -64,6 +64,7 @@ Partial Class Subscribe
                 .Parameters.Clear()
                 .Parameters.AddWithValue("@Email", txtEmail.Text)
                 adoConnection.Open()
+                .Transaction = adoConnection.BeginTransaction(IsolationLevel.Serializable)
 
                 ' A nonzero count from either check stops the subscription with the same
                 ' already-registered message.
@@ -86,6 +87,23 @@ Partial Class Subscribe
                     Exit Sub
                 End If
 
+                'активации
+                Dim sLink As String = "<a href='" & Session("ShopURL") & "/Subscribe.aspx?ID=" & sActivateCode & "'>" & Session("ShopURL") & "/Subscribe.aspx?ID=" & sActivateCode & "</a>"
+
+                Dim clsMailParameters As New clsMailParam_OnSubscribeActivate
+                clsMailParameters.Link = sLink
+
+                Dim sMailText As String = SendMail.BuildMail(clsMailParameters)
+
+                ' When isDebug is True, the mail text is shown instead of being sent. A failed send
+                ' ends here, before the address is stored.
+                If Session("isDebug") = True Then
+                    MsgBox(Resources.Resource.Client_Subscribe_Whom & Me.txtEmail.Text & Chr(13) & Resources.Resource.Client_Subscribe_Text & sMailText)
+                Else
+                    Dim sSendResult As String = SendMail.SendMail(Me.txtEmail.Text, Resources.Resource.Client_Subscribe_NewSubscribe, sMailText, True, Session("supportSMTPServer"), Session("supportLogin"), Session("supportPassword"), Session("supportEmail"))
+                    If sSendResult <> "True" Then Throw New Exception(sSendResult)
+                End If
+
                 .CommandType = CommandType.StoredProcedure
                 ' The insert runs only after both checks found no match.
                 .CommandText = "[dbo].[sp_SubscribeInsertEmail]"
@@ -94,23 +112,9 @@ Partial Class Subscribe
                 .Parameters.AddWithValue("@ActivateCode", sActivateCode)
                 .Parameters.AddWithValue("@DectivateCode", sDectivateCode)
                 .ExecuteNonQuery()
+                .Transaction.Commit()
                 adoConnection.Close()
             End With
-
-            'активации
-            Dim sLink As String = "<a href='" & Session("ShopURL") & "/Subscribe.aspx?ID=" & sActivateCode & "'>" & Session("ShopURL") & "/Subscribe.aspx?ID=" & sActivateCode & "</a>"
-
-            Dim clsMailParameters As New clsMailParam_OnSubscribeActivate
-            clsMailParameters.Link = sLink
-
-            Dim sMailText As String = SendMail.BuildMail(clsMailParameters)
-
-            ' When isDebug is True, the mail text is shown instead of being sent.
-            If Session("isDebug") = True Then
-                MsgBox(Resources.Resource.Client_Subscribe_Whom & Me.txtEmail.Text & Chr(13) & Resources.Resource.Client_Subscribe_Text & sMailText)
-            Else
-                SendMail.SendMail(Me.txtEmail.Text, Resources.Resource.Client_Subscribe_NewSubscribe, sMailText, True, Session("supportSMTPServer"), Session("supportLogin"), Session("supportPassword"), Session("supportEmail"))
-            End If
 
             Me.txtEmail.Text = ""
 
@@ -123,8 +127,8 @@ Partial Class Subscribe
         Catch ex As Exception
             adoConnection.Close()
             Me.lblError.Visible = True
-            ' Any failure lands here, including the mail step, which runs after the address is
-            ' already stored.
+            ' Any failure lands here, including the mail step, which runs before the address is
+            ' stored.
             Me.lblError.Text = ex.Message + " at Subscribe <br /> <br />"
         End Try
 
