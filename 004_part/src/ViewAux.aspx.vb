@@ -133,7 +133,13 @@ Partial Public Class ViewAux
 
         If Request("ID") <> Nothing Then
             If IsNumeric(Request("ID")) Then
-                Me.ShowAuxPage2(CInt(Request("ID")))
+                Dim auxID As Integer
+                Try
+                    auxID = CInt(Request("ID"))
+                Catch exc As OverflowException
+                    Exit Sub
+                End Try
+                Me.ShowAuxPage2(auxID)
             End If
         End If
     End Sub
