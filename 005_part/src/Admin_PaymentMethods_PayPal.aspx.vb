@@ -45,6 +45,9 @@ Partial Class Admin_PaymentMethods_PayPal
                 End With
                 connection.Close()
             Catch ex As Exception
+                lblError.Text = ex.Message
+                lblError.Visible = True
+                btnSave.Enabled = False
             Finally
                 connection.Close()
             End Try
@@ -62,9 +65,11 @@ Partial Class Admin_PaymentMethods_PayPal
         Dim connection = New SqlConnection(ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
         Try
             connection.Open()
+            Dim transaction As SqlTransaction = connection.BeginTransaction()
             Dim cmd As SqlCommand = New SqlCommand
             With cmd
                 .Connection = connection
+                .Transaction = transaction
                 .CommandText = "[Settings].[sp_UpdateModuleEnableState]"
                 .CommandType = CommandType.StoredProcedure
                 .Parameters.AddWithValue("@ModuleID", 6)
@@ -89,8 +94,11 @@ Partial Class Admin_PaymentMethods_PayPal
                 .Parameters.AddWithValue("@SettingValue", txtEmail.Text)
                 .ExecuteNonQuery()
             End With
+            transaction.Commit()
             connection.Close()
         Catch ex As Exception
+            lblError.Text = ex.Message
+            lblError.Visible = True
         Finally
             connection.Close()
         End Try
