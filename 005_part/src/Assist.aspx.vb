@@ -58,7 +58,8 @@ Partial Class Admin_PaymentMethods_Assist
 
                 myCon.Close()
             Catch ex As Exception
-
+                lblError.Text = ex.Message
+                lblError.Visible = True
             Finally
                 myCon.Close()
 
@@ -119,7 +120,8 @@ Partial Class Admin_PaymentMethods_Assist
             myCon.Close()
 
         Catch ex As Exception
-
+            lblError.Text = ex.Message
+            lblError.Visible = True
 
         Finally
 
