@@ -33,9 +33,10 @@ Partial Class Admin_PaymentMethods_Authorize
                     ' together.
                     .Parameters.AddWithValue("@ModuleID", 10)
 
-                    ' If the query returns no value, the cast throws and the empty Catch skips
-                    ' loading the settings below.
-                    chkModuleEnabled.Checked = CType(.ExecuteScalar(), Boolean)
+                    ' If the query returns no value, the module is shown as disabled and the
+                    ' settings below are still loaded.
+                    Dim enabledState As Object = .ExecuteScalar()
+                    chkModuleEnabled.Checked = enabledState IsNot Nothing AndAlso Not IsDBNull(enabledState) AndAlso CType(enabledState, Boolean)
                     ' Clearing is required because the same command is reused and @ModuleID is
                     ' added again.
                     .Parameters.Clear()
@@ -70,6 +71,9 @@ Partial Class Admin_PaymentMethods_Authorize
                 conn.Close()
 
             Catch ex As Exception
+                lblError.Text = ex.Message
+                lblError.Visible = True
+                btnSave.Enabled = False
             Finally
                 conn.Close()
             End Try
@@ -141,6 +145,8 @@ Partial Class Admin_PaymentMethods_Authorize
             conn.Close()
 
         Catch ex As Exception
+            lblError.Text = ex.Message
+            lblError.Visible = True
         Finally
             conn.Close()
         End Try
