@@ -87,6 +87,7 @@ Public Class AuxPage
             ' lookup happens once and later postbacks fall back to the category filter.
             If Session("_FromButton") = True Then
                 Session("_FromButton") = False
+                Context.Items("_FromButton") = True
                 ' A lookup by number ignores the category filter, so the filter returns to its
                 ' first entry, "no filter".
                 Session("_DropDLIndex") = 0
@@ -252,7 +253,7 @@ Public Class AuxPage
 
     Protected Sub DetailsView1_DataBound(ByVal sender As Object, ByVal e As System.EventArgs) Handles DetailsView1.DataBound
         If DetailsView1.DataItemCount = 0 AndAlso _
-            Session("_FromButton") = True Then
+            Context.Items("_FromButton") = True Then
             spAuxFoundNotification.InnerHtml = "Aux страница с данным ID не найдена"
         End If
     End Sub
