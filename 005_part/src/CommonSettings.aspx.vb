@@ -491,8 +491,8 @@ Public Class CommonSettings
                 .Append("supportLogin = " & Session("supportLogin") & "<br/>")
                 .Append("supportPassword = " & Session("supportPassword") & "<br/>")
                 .Append("supportEmail = " & Session("supportEmail") & "<br/>")
-                Session("MailProductQuestion") = txtEmailProductQuestion.Text
-                Session("MailProductDiscuss") = txtEmailProductDiscuss.Text
+                .Append("MailProductQuestion = " & Session("MailProductQuestion") & "<br/>")
+                .Append("MailProductDiscuss = " & Session("MailProductDiscuss") & "<br/>")
             End With
             msgErr(s.ToString)
         Catch ex As Exception
