@@ -75,7 +75,9 @@ Partial Class Admin_PaymentMethods_E_Gold
 
                 objConnection.Close()
             Catch ex As Exception
-
+                lblError.Text = ex.Message
+                lblError.Visible = True
+                btnSave.Enabled = False
             Finally
                 objConnection.Close()
             End Try
@@ -96,6 +98,7 @@ Partial Class Admin_PaymentMethods_E_Gold
         ' The calls below share no transaction, so an exception stops the later updates while
         ' earlier ones remain written.
         objConnection.Open()
+        Try
 
         Dim objCommand As New SqlCommand
 
@@ -139,6 +142,9 @@ Partial Class Admin_PaymentMethods_E_Gold
         End With
 
         objConnection.Close()
+        Finally
+            objConnection.Close()
+        End Try
 
         ' Reached only when every update succeeded, since this method has no exception handler.
         Master.LoadPaymentMethods()
