@@ -33,9 +33,9 @@ Partial Class Admin_ShippingMethod_FixedPrice
                     .CommandText = "[Settings].[sp_GetShippingModuleEnableState]"
                     .CommandType = CommandType.StoredProcedure
                     .Parameters.AddWithValue("@ModuleID", 2)
-                    ' A DBNull result fails the implicit Boolean conversion, and the empty Catch
-                    ' then skips loading the price.
-                    chkModuleEnabled.Checked = .ExecuteScalar
+                    ' A DBNull result is read as not enabled.
+                    Dim oEnabled As Object = .ExecuteScalar
+                    chkModuleEnabled.Checked = (oEnabled IsNot Nothing AndAlso Not IsDBNull(oEnabled) AndAlso CBool(oEnabled))
                     .Parameters.Clear()
 
                     'setting current values as selected
@@ -58,6 +58,7 @@ Partial Class Admin_ShippingMethod_FixedPrice
                 End With
                 objConnection.Close()
             Catch ex As Exception
+                Throw
             Finally
                 objConnection.Close()
             End Try
@@ -108,14 +109,14 @@ Partial Class Admin_ShippingMethod_FixedPrice
 
             objConnection.Close()
         Catch ex As Exception
+            Throw
         Finally
             ' Close on an already closed SqlConnection does nothing, so this also covers leaving
             ' the Try early through the Catch.
             objConnection.Close()
         End Try
 
-        ' Runs even when the save failed, because the Catch above ends the handling of any
-        ' exception.
+        ' Runs only when the save succeeded, because the Catch above passes any exception on.
         Master.LoadShippingMethods()
 
     End Sub
