@@ -96,14 +96,13 @@ Public Class Admin_NewsCategory
 
                         dtrRead = .ExecuteReader()
 
+                        Dim lstPictures As New System.Collections.Generic.List(Of String)
                         While (dtrRead.Read)
                             ' Pictures live one folder above this page's folder: a page folder of
-                            ' "C:\site\Admin" gives "C:\site\news_pictures\<Picture>". Files are
-                            ' removed before the category row, so a later failure leaves them
-                            ' deleted.
-                            If (File.Exists(SplitPath(MapPath(TemplateSourceDirectory)) & "\news_pictures\" & dtrRead("Picture"))) Then
-                                File.Delete(SplitPath(MapPath(TemplateSourceDirectory)) & "\news_pictures\" & dtrRead("Picture"))
-                            End If
+                            ' "C:\site\Admin" gives "C:\site\news_pictures\<Picture>". Paths are
+                            ' collected here and the files are removed only after the category
+                            ' row has been deleted.
+                            lstPictures.Add(SplitPath(MapPath(TemplateSourceDirectory)) & "\news_pictures\" & dtrRead("Picture"))
                         End While
 
                         ' The reader must be closed before ExecuteNonQuery runs on the same
@@ -117,6 +116,12 @@ Public Class Admin_NewsCategory
                         .Parameters.AddWithValue("@ID", e.CommandArgument)
 
                         .ExecuteNonQuery()
+
+                        For Each strPicture As String In lstPictures
+                            If (File.Exists(strPicture)) Then
+                                File.Delete(strPicture)
+                            End If
+                        Next
 
                         conInsert.Close()
 
