@@ -55,6 +55,9 @@ Partial Class PaymentMethods_2checkout
                 End With
                 myConnection.Close()
             Catch ex As Exception
+                lblError.Text = ex.Message
+                lblError.Visible = True
+                btnSave.Enabled = False
             Finally
                 myConnection.Close()
             End Try
@@ -111,6 +114,8 @@ Partial Class PaymentMethods_2checkout
             End With
             myConnection.Close()
         Catch ex As Exception
+            lblError.Text = ex.Message
+            lblError.Visible = True
         Finally
             myConnection.Close()
         End Try
