@@ -81,6 +81,8 @@ Partial Class Admin_ShippingMethod_PerKG
                 sqlConnection.Close()
             Catch ex As Exception
                 ' On failure the price box is left empty, and Finally still closes the connection.
+                msgErr(ex.Message & " atPage_Load")
+                btnSave.Enabled = False
                 Return
             Finally
                 sqlConnection.Close()
