@@ -46,9 +46,9 @@ Partial Class Admin_SQLexec
 
             Try
 
-                Dim con As SqlConnection = New SqlConnection(ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
+                Using con As SqlConnection = New SqlConnection(ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
 
-                Dim cmd As SqlCommand = New SqlCommand
+                Using cmd As SqlCommand = New SqlCommand
                 With cmd
                     .Connection = con
                     .CommandType = CommandType.Text
@@ -58,6 +58,8 @@ Partial Class Admin_SQLexec
                 cmd.ExecuteNonQuery()
 
                 con.Close()
+                End Using
+                End Using
             Catch err As Exception
                 lblError.Visible = True
                 lblError.Text = Server.HtmlEncode(err.Message) + "<br />"
