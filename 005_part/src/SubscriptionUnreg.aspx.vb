@@ -16,7 +16,7 @@ Partial Class Admin_SubscriptionUnreg
         Dim dt As String = ""
         ' Nothing or DBNull gives an empty string, not a conversion error.
         If (Not value Is Nothing) And (Not value Is DBNull.Value) Then
-            dt = Convert.ToDateTime(Eval("ActivateDate")).ToString("yyyy-MM-dd hh:mm:ss")
+            dt = Convert.ToDateTime(Eval("ActivateDate")).ToString("yyyy-MM-dd HH:mm:ss")
         Else
             dt = ""
         End If
