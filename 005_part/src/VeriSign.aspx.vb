@@ -95,8 +95,11 @@ Partial Class Admin_PaymentMethods_VeriSign
 
             sqlConnection.Close()
         Catch ex As Exception
-            ' On any failure the page shows whatever was loaded so far, and Finally still closes
-            ' the connection.
+            ' On any failure the page shows whatever was loaded so far with the error, saving is
+            ' disabled, and Finally still closes the connection.
+            lblError.Text = ex.Message
+            lblError.Visible = True
+            btnSave.Enabled = False
             Return
         Finally
             sqlConnection.Close()
@@ -177,11 +180,13 @@ Partial Class Admin_PaymentMethods_VeriSign
 
             sqlConnection.Close()
         Catch ex As Exception
+            lblError.Text = ex.Message
+            lblError.Visible = True
         Finally
             sqlConnection.Close()
         End Try
-        ' Exceptions above are swallowed, so the master's payment list is reloaded even when
-        ' saving failed.
+        ' Exceptions above are shown in lblError, and the master's payment list is reloaded even
+        ' when saving failed.
         Master.LoadPaymentMethods()
     End Sub
 
