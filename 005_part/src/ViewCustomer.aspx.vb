@@ -513,6 +513,8 @@ Public Class Admin_ViewCustomer
 
             myConnection.Close()
         Catch InvalidOperationException As Exception
+            msgErr(InvalidOperationException.Message & " at btnAddChangeContact_Click")
+            Exit Sub
         Finally
             myConnection.Close()
         End Try
@@ -714,9 +716,15 @@ Public Class Admin_ViewCustomer
                 End Try
             Case 1
                 Try
-                    ' The customer ID is sent as a parameter, which DtDataBind_ByID adds before
-                    ' filling.
-                    Dim s As String = "EXEC [Order].[sp_GetOrderHistory_byCustomerID] @CustomerID = @CustomerID"
+                    ' The customer ID and the typed order number are sent as parameters, which
+                    ' DtDataBind_ByID adds before filling.
+                    Dim s As String = "SELECT [Order].[Order].OrderID, [Order].[Order].OrderDiscount, [Order].OrderStatus.StatusName, [Order].[Order].Sum, " + _
+                   "[Order].[Order].OrderDate, [Order].[Order].CurrencyCode, " + _
+                   "[Order].[Order].CurrencyValue, [Order].[Order].ShippingMethod, [Order].[Order].PaymentType, Customers.Customer.ID, " + _
+                   "Customers.Customer.FirstName, Customers.Customer.LastName, Customers.Customer.ID2, [Order].[Order].CustomerID " + _
+                   "FROM  [Order].[Order] INNER JOIN  [Order].OrderStatus ON [Order].[Order].OrderStatusID = [Order].OrderStatus.OrderStatusID " + _
+                   "INNER JOIN Customers.Customer ON [Order].[Order].CustomerID = Customers.Customer.ID " + _
+                   "WHERE [Order].[Order].CustomerID = @CustomerID AND [Order].[Order].OrderID = @OrderID"
 
                     Return s
                 Catch exc As Exception
@@ -735,6 +743,7 @@ Public Class Admin_ViewCustomer
             ' Request gives Nothing when the key is absent; "" is passed instead so the parameter
             ' always carries a value.
             adpt.SelectCommand.Parameters.AddWithValue("@CustomerID", If(Page.Request("CustomerID"), ""))
+            adpt.SelectCommand.Parameters.AddWithValue("@OrderID", txtOrderID.Text.Trim())
             Dim ds As New DataSet
             adpt.Fill(ds)
             intRecordCount.Text = ds.Tables(0).Rows.Count
@@ -840,10 +849,10 @@ Public Class Admin_ViewCustomer
 
     Public Sub ShowNext(ByVal s As Object, ByVal e As EventArgs)
         Try
-            ' Moves forward only while index + size + 1 is below the record count. With 25 records
+            ' Moves forward only while index + size is below the record count. With 25 records
             ' and a page size of 10, index 0 goes to 10 and 10 goes to 20. At 20 the index stays
             ' put and the same page is bound again.
-            If CType(intCurrIndex.Text, Integer) + CType(intPageSize.Text, Integer) + 1 < CType(intRecordCount.Text, Integer) Then
+            If CType(intCurrIndex.Text, Integer) + CType(intPageSize.Text, Integer) < CType(intRecordCount.Text, Integer) Then
                 intCurrIndex.Text = CStr(CType(intCurrIndex.Text, Integer) + CType(intPageSize.Text, Integer))
             End If
 
