@@ -12,7 +12,7 @@ Partial Class Admin_ViewOrder
     End Sub
 
     Protected Sub Page_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-        Page.Title = Session("ShopName") & " - " & Resources.Resource.Admin_ViewOrder_ItemNum & Request("OrderID")
+        Page.Title = Session("ShopName") & " - " & Resources.Resource.Admin_ViewOrder_ItemNum & HtmlText(Request("OrderID"))
 
         If (Request("OrderID") Is Nothing) Then Response.Redirect("default.aspx")
         lblOrderID.Text = Resources.Resource.Admin_ViewOrder_ItemNum & HtmlText(Request("OrderID"))
@@ -100,6 +100,8 @@ Partial Class Admin_ViewOrder
             End With
             _connection.Close()
         Catch ex As Exception
+            lblError.Text = HtmlText(ex.Message) + " at Page_Load"
+            lblError.Visible = True
         Finally
             _connection.Close()
         End Try
