@@ -58,7 +58,8 @@ Public Partial Class Admin_PaymentMethods_WorldPay
                 End With
                 myConnection.Close()
             Catch exc As Exception
-
+                lblError.Text = exc.Message
+                lblError.Visible = True
             Finally
                 ' Runs even after an error; closing an already closed connection does no harm.
                 myConnection.Close()
@@ -111,7 +112,8 @@ Public Partial Class Admin_PaymentMethods_WorldPay
             End With
             myConnection.Close()
         Catch exc As Exception
-
+            lblError.Text = exc.Message
+            lblError.Visible = True
         Finally
             myConnection.Close()
         End Try
