@@ -77,7 +77,7 @@ Partial Public Class MasterPageAdmin
             If Me.Request.Cookies(clsSettings.GetCookieCollectionName) IsNot Nothing Then
                 Dim cok As HttpCookie
                 cok = Me.Request.Cookies(clsSettings.GetCookieCollectionName)
-                If cok("cUserAdmin") = "1" Then
+                If cok("cUserAdmin") = "1" AndAlso CStr(Session("IsAdmin")) = "True" Then
                     Session("IsAdmin") = "True"
                 Else
                     Session("IsAdmin") = "False"
