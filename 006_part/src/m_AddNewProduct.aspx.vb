@@ -282,7 +282,7 @@ Public Class Admin_m_AddNewProduct
     End Sub
 
     Private Function ismsgDeb() As Boolean
-        Return lblError.Visible
+        Return lblDedugInfo.Visible
     End Function
 
     Private Sub msgErr(ByVal Clean As Boolean)
@@ -543,20 +543,7 @@ Public Class Admin_m_AddNewProduct
 
             Else
                 If Session("IsAdmin") = "False" Then
-                    If Request.Cookies(clsSettings.GetCookieCollectionName()) IsNot Nothing Then
-                        Dim CookieCollection As HttpCookie = Request.Cookies(clsSettings.GetCookieCollectionName())
-                        If CookieCollection("cUserAdmin") = "1" Then
-                            Session("IsAdmin") = "True"
-                        Else
-                            Session("IsAdmin") = "False"
-                        End If
-                    Else
-                        Session("IsAdmin") = "False"
-                    End If
-
-                    If Session("IsAdmin") = "False" Then
-                        Response.Redirect("../" & Session("ClientFolder") & "AccessDenied.aspx")
-                    End If
+                    Response.Redirect("../" & Session("ClientFolder") & "AccessDenied.aspx")
                 End If
             End If
 
@@ -971,7 +958,7 @@ Public Class Admin_m_AddNewProduct
                 lblError.Text += Resources.Resource.Admin_m_Product_NoName & "<br/>"
             End If
 
-            txtPrice.Text = txtPrice.Text.Replace(".", ",")
+            txtPrice.Text = txtPrice.Text.Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
             If (txtPrice.Text = "") Or Not (IsNumeric(txtPrice.Text) AndAlso CInt(txtPrice.Text) >= 0) Then
                 lblError.Visible = True
                 lblError.Text += Resources.Resource.Admin_m_Product_NoPrice & "<br/>"
@@ -1230,8 +1217,8 @@ Public Class Admin_m_AddNewProduct
             ih = objImg.Height
 
             'Save big image
-            Dim bmp As Bitmap
-            Dim g As Graphics
+            Dim bmp As Bitmap = Nothing
+            Dim g As Graphics = Nothing
             nameFile = strPhotoNameFromDB + "_big.jpg"
 
             Try
@@ -1241,11 +1228,14 @@ Public Class Admin_m_AddNewProduct
                 g.InterpolationMode = InterpolationMode.HighQualityBicubic
                 g.DrawImage(objImg, 0, 0, iw, ih)
                 g.Flush()
-                Dim fs1 As New System.IO.FileStream(path + nameFile, System.IO.FileMode.Create)
-                bmp.Save(fs1, objImg.RawFormat)
-                fs1.Close()
+                Using fs1 As New System.IO.FileStream(path + nameFile, System.IO.FileMode.Create)
+                    bmp.Save(fs1, objImg.RawFormat)
+                End Using
             Catch err As Exception
                 msgErr(err.Message + " at _big")
+            Finally
+                If g IsNot Nothing Then g.Dispose()
+                If bmp IsNot Nothing Then bmp.Dispose()
             End Try
 
             If (objImg.Height > objImg.Width) Then
@@ -1260,9 +1250,11 @@ Public Class Admin_m_AddNewProduct
                     g1.InterpolationMode = InterpolationMode.HighQualityBicubic
                     g1.DrawImage(objImg, 0, 0, iw, ih)
                     g1.Flush()
-                    Dim fs2 As New System.IO.FileStream(path + nameFile, System.IO.FileMode.Create)
-                    bmp1.Save(fs2, objImg.RawFormat)
-                    fs2.Close()
+                    Using fs2 As New System.IO.FileStream(path + nameFile, System.IO.FileMode.Create)
+                        bmp1.Save(fs2, objImg.RawFormat)
+                    End Using
+                    g1.Dispose()
+                    bmp1.Dispose()
                 Catch err As Exception
                     msgErr(err.Message + " at _middle")
                 End Try
@@ -1278,9 +1270,11 @@ Public Class Admin_m_AddNewProduct
                     g4.InterpolationMode = InterpolationMode.HighQualityBicubic
                     g4.DrawImage(objImg, 0, 0, iw, ih)
                     g4.Flush()
-                    Dim fs5 As New System.IO.FileStream(path + nameFile, System.IO.FileMode.Create)
-                    bmp4.Save(fs5, objImg.RawFormat)
-                    fs5.Close()
+                    Using fs5 As New System.IO.FileStream(path + nameFile, System.IO.FileMode.Create)
+                        bmp4.Save(fs5, objImg.RawFormat)
+                    End Using
+                    g4.Dispose()
+                    bmp4.Dispose()
                 Catch err As Exception
                     msgErr(err.Message + " at _small")
                 End Try
@@ -1296,9 +1290,11 @@ Public Class Admin_m_AddNewProduct
                     g5.InterpolationMode = InterpolationMode.HighQualityBicubic
                     g5.DrawImage(objImg, 0, 0, iw, ih)
                     g5.Flush()
-                    Dim fs6 As New System.IO.FileStream(path + nameFile, System.IO.FileMode.Create)
-                    bmp5.Save(fs6, objImg.RawFormat)
-                    fs6.Close()
+                    Using fs6 As New System.IO.FileStream(path + nameFile, System.IO.FileMode.Create)
+                        bmp5.Save(fs6, objImg.RawFormat)
+                    End Using
+                    g5.Dispose()
+                    bmp5.Dispose()
                 Catch err As Exception
                     msgErr(err.Message + " at _xsmall")
                 End Try
@@ -1314,9 +1310,11 @@ Public Class Admin_m_AddNewProduct
                     g1.InterpolationMode = InterpolationMode.HighQualityBicubic
                     g1.DrawImage(objImg, 0, 0, iw, ih)
                     g1.Flush()
-                    Dim fs2 As New System.IO.FileStream(path + nameFile, System.IO.FileMode.Create)
-                    bmp1.Save(fs2, objImg.RawFormat)
-                    fs2.Close()
+                    Using fs2 As New System.IO.FileStream(path + nameFile, System.IO.FileMode.Create)
+                        bmp1.Save(fs2, objImg.RawFormat)
+                    End Using
+                    g1.Dispose()
+                    bmp1.Dispose()
                 Catch err As Exception
                     msgErr(err.Message + " at _middle")
                 End Try
@@ -1332,9 +1330,11 @@ Public Class Admin_m_AddNewProduct
                     g4.InterpolationMode = InterpolationMode.HighQualityBicubic
                     g4.DrawImage(objImg, 0, 0, iw, ih)
                     g4.Flush()
-                    Dim fs5 As New System.IO.FileStream(path + nameFile, System.IO.FileMode.Create)
-                    bmp4.Save(fs5, objImg.RawFormat)
-                    fs5.Close()
+                    Using fs5 As New System.IO.FileStream(path + nameFile, System.IO.FileMode.Create)
+                        bmp4.Save(fs5, objImg.RawFormat)
+                    End Using
+                    g4.Dispose()
+                    bmp4.Dispose()
                 Catch err As Exception
                     msgErr(err.Message + " at _small")
                 End Try
@@ -1350,14 +1350,17 @@ Public Class Admin_m_AddNewProduct
                     g5.InterpolationMode = InterpolationMode.HighQualityBicubic
                     g5.DrawImage(objImg, 0, 0, iw, ih)
                     g5.Flush()
-                    Dim fs6 As New System.IO.FileStream(path + nameFile, System.IO.FileMode.Create)
-                    bmp5.Save(fs6, objImg.RawFormat)
-                    fs6.Close()
+                    Using fs6 As New System.IO.FileStream(path + nameFile, System.IO.FileMode.Create)
+                        bmp5.Save(fs6, objImg.RawFormat)
+                    End Using
+                    g5.Dispose()
+                    bmp5.Dispose()
                 Catch err As Exception
                     msgErr(err.Message + " at _xsmall")
                 End Try
             End If
 
+            objImg.Dispose()
             Me.txtPhotoDescription.Text = ""
             GridView2.DataBind()
 
@@ -1370,8 +1373,8 @@ Public Class Admin_m_AddNewProduct
         If e.CommandName = "SelectImage" Then
             intItem = CInt(e.CommandArgument)
 
+            Dim connection As New SqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
             Try
-                Dim connection As New SqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
                 connection.Open()
                 Dim SqlCommand As New SqlCommand
                 With SqlCommand
@@ -1385,6 +1388,7 @@ Public Class Admin_m_AddNewProduct
                 End With
                 connection.Close()
             Catch err As Exception
+                connection.Close()
                 msgErr(err.Message + " at SelectImage")
             End Try
 
@@ -1476,7 +1480,7 @@ Public Class Admin_m_AddNewProduct
             Dim cs As ClientScriptManager = Page.ClientScript
             Dim cstext As New System.Text.StringBuilder()
             cstext.Append("<script type='text/javascript' language='javascript'> ")
-            cstext.Append("window.opener.location = 'Details.aspx?ProductID=" + Request("ProductID") + "'; ")
+            cstext.Append("window.opener.location = 'Details.aspx?ProductID=" + HttpUtility.JavaScriptStringEncode(Server.UrlEncode(Request("ProductID"))) + "'; ")
             cstext.Append("self.close(); ")
             cstext.Append("<" + "/script>")
             cs.RegisterClientScriptBlock(cstype, csname, cstext.ToString())
