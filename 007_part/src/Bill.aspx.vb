@@ -40,7 +40,7 @@ Public Class Bill
         lblOrderID.Text = Session("OrderID")
         lblOrderID2.Text = Session("OrderID")
 
-        Dim sqlConnection As New SqlConnection(ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
+        Using sqlConnection As New SqlConnection(ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
         sqlConnection.Open()
 
         Dim sqlCommand As New SqlCommand()
@@ -128,5 +128,6 @@ Public Class Bill
             dr.Close()
         End With
         sqlConnection.Close()
+        End Using
     End Sub
 End Class
