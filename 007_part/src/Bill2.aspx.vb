@@ -52,6 +52,7 @@ Partial Class Bill2
 
         Dim connection As New SqlClient.SqlConnection(ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
         connection.Open()
+        Try
         command = New SqlClient.SqlCommand
 
         With command
@@ -116,9 +117,9 @@ Partial Class Bill2
                 ' Discount is a percentage of Sum, and shipping is added after it. Sum 1000,
                 ' discount 10, shipping 50 gives 1000 / 100 * 90 + 50 = 950.
                 totalpricewithout = (CDec(reader("Sum") / 100) * (100 - CDec(reader("OrderDiscount")))) + CDec(reader("ShippingCost"))
-                ' Extracts VAT from an amount that already contains it. Rate 18 on 1180 gives 1180
-                ' * 18 / 118 = 180.
-                NDSPrice = (totalpricewithout * NDSRate) / (100 + NDSRate)
+                ' When VAT is included, extracts it from the amount. Rate 18 on 1180 gives 1180
+                ' * 18 / 118 = 180. Otherwise charges it on the amount: 1000 * 18 / 100 = 180.
+                NDSPrice = If(NDSIncluded, (totalpricewithout * NDSRate) / (100 + NDSRate), totalpricewithout * NDSRate / 100)
             End While
             reader.Close()
 
@@ -141,17 +142,17 @@ Partial Class Bill2
                 End If
 
                 Dim totalpricetopayint As Integer
+                Dim totalpricetopay As Decimal = If(NDSIncluded, totalpricewithout, totalpricewithout + NDSPrice)
                 ' Whole rubles for the words, truncated: 1180.75 gives 1180. Amounts above
                 ' Int32.MaxValue throw.
-                totalpricetopayint = Convert.ToInt32(Math.Floor(totalpricewithout + NDSPrice))
+                totalpricetopayint = Convert.ToInt32(Math.Floor(totalpricetopay))
 
                 Dim totalpricetopaykop As Integer = 0
 
                 If totalpricewithout <> 0 Then
 
-                    ' Takes the last two characters of the rounded amount. "1180.75" gives "75",
-                    ' which is then converted to Integer.
-                    totalpricetopaykop = CStr(Math.Round((totalpricewithout + NDSPrice), 2)).Substring(CStr(Math.Round((totalpricewithout + NDSPrice), 2)).Length - 2, 2)
+                    ' Takes the hundredths of the rounded amount. 1180.75 gives 75.
+                    totalpricetopaykop = CInt((Math.Round(totalpricetopay, 2) * 100) Mod 100)
 
                 Else
                     totalpricetopaykop = 0
@@ -183,7 +184,7 @@ Partial Class Bill2
                 totalpricetopayint = Convert.ToInt32(Math.Floor(NDSPrice))
                 If NDSPrice <> 0 Then
 
-                    totalpricetopaykop = CStr(Math.Round((NDSPrice), 2)).Substring(CStr(Math.Round((NDSPrice), 2)).Length - 2, 2)
+                    totalpricetopaykop = CInt((Math.Round(NDSPrice, 2) * 100) Mod 100)
 
                 Else
                     totalpricetopaykop = 0
@@ -214,7 +215,9 @@ Partial Class Bill2
 
         End With
 
-        connection.Close()
+        Finally
+            connection.Close()
+        End Try
 
     End Sub
 
