@@ -399,7 +399,11 @@ Partial Class Admin_Catalog
                     Else
                         objRow.ShowRatio = False
                     End If
-                    objRow.SortOrder = 0
+                    If Not objReader("SortOrder") Is DBNull.Value Then
+                        objRow.SortOrder = objReader("SortOrder")
+                    Else
+                        objRow.SortOrder = 0
+                    End If
                     dtProducts.Rows.Add(objRow)
                 End While
 
