@@ -116,6 +116,7 @@ Public Class AdminDetails
         Dim dbCmd As New SqlCommand
         dbCmd.Connection = dbCon
         dbCon.Open()
+        Try
 
         '' check if this page can be shown
         With dbCmd
@@ -124,8 +125,7 @@ Public Class AdminDetails
             .Parameters.Clear()
             .Parameters.AddWithValue("@ID", Request("ProductID"))
             If CInt(.ExecuteScalar()) = 0 Then
-                ' Response.Redirect ends the request here, so the connection must be closed first
-                ' or it would stay open.
+                ' Response.Redirect ends the request here, so the connection is closed first.
                 dbCon.Close()
                 Response.Redirect("Default.aspx")
             End If
@@ -186,6 +186,7 @@ Public Class AdminDetails
                         picturesInDatalist = imgBitmap.Height
                         picturesInList = imgBitmap.Width
                     End If
+                    imgBitmap.Dispose()
                 Else
                     imgBitmap = Nothing
                     workRow.Height = 0
@@ -315,6 +316,9 @@ Public Class AdminDetails
         ''''''''''''''''''''''''''''''''
         '' Display category description and subcategories
         DisplayDescriptionAndSubCategories()
+        Finally
+            dbCon.Close()
+        End Try
     End Sub
 
     Private Sub DisplayDescriptionAndSubCategories()
@@ -473,6 +477,7 @@ Public Class AdminDetails
         Dim sPrice As Decimal
         Dim dbCon As New SqlConnection(ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
         dbCon.Open()
+        Try
         Dim dbCmd As New SqlCommand
         With dbCmd
             .Connection = dbCon
@@ -511,7 +516,9 @@ Public Class AdminDetails
 
             dbRes.Close()
         End With
-        dbCon.Close()
+        Finally
+            dbCon.Close()
+        End Try
 
     End Sub
 
