@@ -6,7 +6,7 @@ Partial Public Class TechDemos_Default2
     ''' </summary>
     Protected Overrides Sub InitializeCulture()
         Dim lang As String = Session("Language")
-        If Not lang Is Nothing Or lang <> "" Then
+        If Not lang Is Nothing AndAlso lang <> "" Then
             Dim lang_info As New System.Globalization.CultureInfo(lang)
             System.Threading.Thread.CurrentThread.CurrentUICulture = lang_info
             System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.CreateSpecificCulture(lang)
@@ -18,12 +18,12 @@ Partial Public Class TechDemos_Default2
         Try
             lblError.Visible = False
             Label1.Text = ""
-            ' A dot becomes a comma, so the input reads as a decimal only where the culture's
-            ' decimal separator is a comma.
-            txtPrice.Text = txtPrice.Text.Replace(".", ",")
+            ' A dot becomes the culture's decimal separator, so the input reads as a decimal
+            ' in any culture.
+            txtPrice.Text = txtPrice.Text.Replace(".", System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator)
             If txtPrice.Text = "" Or (Not IsNumeric(txtPrice.Text) OrElse CInt(txtPrice.Text) < 0) Then
                 lblError.Visible = True
-                lblError.Text += "* Введите цену " & "<br/>"
+                lblError.Text = "* Введите цену " & "<br/>"
             End If
 
             ' Visible doubles as the failure flag; it was cleared above, so only this click's
