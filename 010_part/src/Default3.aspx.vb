@@ -6,7 +6,7 @@ Partial Public Class TechDemos_Default3
     ''' </summary>
     Protected Overrides Sub InitializeCulture()
         Dim lang As String = Session("Language")
-        If Not lang Is Nothing Or lang <> "" Then
+        If Not lang Is Nothing AndAlso lang <> "" Then
             Dim lang_info As New System.Globalization.CultureInfo(lang)
             System.Threading.Thread.CurrentThread.CurrentUICulture = lang_info
             System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.CreateSpecificCulture(lang)
