@@ -120,6 +120,8 @@ Partial Class AdvancedSearch
 
     Protected Sub DataList_ItemCommand(ByVal source As Object, ByVal e As DataListCommandEventArgs)
         If (e.CommandName = "AddItemImage") Then
+            Dim conn As SqlConnection = Nothing
+            msgErr(True)
             Try
                 ' Session("Basket") must already hold a BasketDataTable; if it is empty the next
                 ' line throws, and the message is shown instead of redirecting.
@@ -129,7 +131,7 @@ Partial Class AdvancedSearch
                 R.ProductID = CType(e.CommandSource, ImageButton).CommandArgument
                 R.ProductName = CType(e.Item.FindControl("lblProductName"), Label).Text
 
-                Dim conn As New SqlConnection(ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
+                conn = New SqlConnection(ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
                 conn.Open()
                 Dim cmd As New SqlCommand
                 With cmd
@@ -195,6 +197,7 @@ Partial Class AdvancedSearch
                 Master.UpdateBasket()
 
             Catch ex As Exception
+                If conn IsNot Nothing Then conn.Close()
                 msgErr(ex.Message & " at AddItemImage")
             End Try
             ' The redirect sits outside the Try because Response.Redirect ends the request with a
@@ -204,6 +207,8 @@ Partial Class AdvancedSearch
             End If
         End If
         If (e.CommandName = "AddItem") Then
+            Dim conn As SqlConnection = Nothing
+            msgErr(True)
             Try
                 Dim dt As Basket.BasketDataTable = CType(Session("Basket"), Basket.BasketDataTable)
                 Dim R As Basket.BasketRow = dt.NewBasketRow
@@ -211,7 +216,7 @@ Partial Class AdvancedSearch
                 R.ProductID = CType(e.CommandSource, LinkButton).CommandArgument
                 R.ProductName = CType(e.Item.FindControl("lblProductName"), Label).Text
 
-                Dim conn As New SqlConnection(ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
+                conn = New SqlConnection(ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
                 conn.Open()
                 Dim cmd As New SqlCommand
                 With cmd
@@ -267,6 +272,7 @@ Partial Class AdvancedSearch
                 Master.UpdateBasket()
 
             Catch ex As Exception
+                If conn IsNot Nothing Then conn.Close()
                 msgErr(ex.Message & " at AddItem")
             End Try
             If Not msgErr() Then
@@ -503,6 +509,7 @@ Partial Class AdvancedSearch
             Else
                 lblError.Visible = False
             End If
+            ViewState("CurrenctProductNumber") = 1
             SearchProducts()
             pnlResult.Visible = True
 
