@@ -73,7 +73,14 @@ Partial Class ShoppingCart
                         End If
                     Next row
                 Else
-                    Dim amount As Integer = CInt(CType(e.Item.FindControl("txtAmount"), TextBox).Text)
+                    Dim amount As Integer
+                    ' Text that is not a whole number is not saved. Rebinding puts the old amount back in the box.
+                    Try
+                        amount = CInt(CType(e.Item.FindControl("txtAmount"), TextBox).Text)
+                    Catch ex As System.Exception When TypeOf ex Is System.InvalidCastException OrElse TypeOf ex Is System.OverflowException
+                        UpdateBasket()
+                        Exit Sub
+                    End Try
                     ' A negative quantity is not saved. Rebinding puts the old amount back in the
                     ' box.
                     If amount < 0 Then
