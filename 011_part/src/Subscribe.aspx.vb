@@ -55,6 +55,7 @@ Partial Public Class Subscribe
 
         Dim myconn As New SqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("AdvantConnectionString").ConnectionString)
         Dim mycomm As New SqlCommand
+        Dim tran As SqlTransaction = Nothing
 
         Try
             With mycomm
@@ -64,6 +65,8 @@ Partial Public Class Subscribe
                 .Parameters.Clear()
                 .Parameters.AddWithValue("@Email", txtEmail.Text)
                 myconn.Open()
+                tran = myconn.BeginTransaction(IsolationLevel.Serializable)
+                .Transaction = tran
                 ' test email Count
                 If .ExecuteScalar <> 0 Then
                     ' Already exists
@@ -95,7 +98,6 @@ Partial Public Class Subscribe
                 .Parameters.AddWithValue("@ActivateCode", ActivateCode)
                 .Parameters.AddWithValue("@DectivateCode", DectivateCode)
                 .ExecuteNonQuery()
-                myconn.Close()
             End With
 
 
@@ -111,10 +113,13 @@ Partial Public Class Subscribe
             If Session("isDebug") = True Then
                 MsgBox(Resources.Resource.Client_Subscribe_Whom & txtEmail.Text & vbCr & Resources.Resource.Client_Subscribe_Text & strMail)
             Else
-                ' By this point the row is already inserted, so a failed send shows the error
-                ' while the subscription row stays stored.
-                SendMail.SendMail(txtEmail.Text, Resources.Resource.Client_Subscribe_NewSubscribe, strMail, True, CType(Session("supportSMTPServer"), String), CType(Session("supportLogin"), String), CType(Session("supportPassword"), String), CType(Session("supportEmail"), String))
+                ' The insert is committed only after the send, so a failed send shows the error
+                ' and leaves no subscription row stored.
+                Dim strSendResult As String = SendMail.SendMail(txtEmail.Text, Resources.Resource.Client_Subscribe_NewSubscribe, strMail, True, CType(Session("supportSMTPServer"), String), CType(Session("supportLogin"), String), CType(Session("supportPassword"), String), CType(Session("supportEmail"), String))
+                If strSendResult <> "True" Then Throw New Exception(strSendResult)
             End If
+            tran.Commit()
+            myconn.Close()
 
             txtEmail.Text = ""
             lblInfo.Visible = True : lblInfo.Text = Resources.Resource.Client_Subscribe_RegSuccess & " <br /><br />" & Resources.Resource.Client_Subscribe_Instruction
