@@ -92,7 +92,7 @@ Partial Class SubscribeDeactivate
                 ' When the session debug flag is set, the message is shown instead of being
                 ' mailed.
                 If Session("isDebug") = True Then
-                    MsgBox("Кому:" & txtEmailAdress.Text & Chr(13) & "Текст:" & MessageText)
+                    lblUnregSubscribeResult.Text = "Кому:" & Server.HtmlEncode(txtEmailAdress.Text) & "<br />" & "Текст:" & MessageText
                 Else
                     SendMail.SendMail(txtEmailAdress.Text, Resources.Resource.Client_SubscribeDeactivate_DeactivateNews, MessageText, True, Session("supportSMTPServer"), Session("supportLogin"), Session("supportPassword"), Session("supportEmail"))
                 End If
