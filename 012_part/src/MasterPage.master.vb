@@ -103,7 +103,7 @@ Partial Public Class MasterPage
             'перевод
             Dim Language As String
             Language = Session("Language")
-            If Not Language Is Nothing Or Not Language = "" Then
+            If Not Language Is Nothing AndAlso Not Language = "" Then
                 System.Threading.Thread.CurrentThread.CurrentUICulture = New System.Globalization.CultureInfo(Language)
                 System.Threading.Thread.CurrentThread.CurrentCulture = System.Globalization.CultureInfo.CreateSpecificCulture(Language)
             End If
@@ -400,6 +400,7 @@ Partial Public Class MasterPage
 
             Dim cn As SqlConnection = New SqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
             cn.Open()
+            Try
             Dim cmd As New SqlCommand
 
             With cmd
@@ -448,7 +449,9 @@ Partial Public Class MasterPage
 
             End With
 
-            cn.Close()
+            Finally
+                cn.Close()
+            End Try
 
 
             If Not customerRow Is Nothing Then
@@ -531,6 +534,7 @@ Partial Public Class MasterPage
             Dim cmd As SqlCommand
             Dim dr, ditemp, dritem As SqlDataReader
             cn.Open()
+            Try
             cmd = New SqlCommand
             With cmd
                 .Connection = cn
@@ -546,7 +550,7 @@ Partial Public Class MasterPage
                 dr.Close()
 
 
-                For Each Order As TempOrder In List
+                For Each Order As TempOrder In List.ToArray()
                     '               надо найти ProductName
                     .CommandText = "[Catalog].[sp_GetProductNameAndDescription]"
                     .CommandType = CommandType.StoredProcedure
@@ -564,7 +568,7 @@ Partial Public Class MasterPage
                     .Parameters.AddWithValue("@ProductID", Order.ProductID)
                     .Parameters.AddWithValue("@OfferListID", Session("OfferListID"))
                     dritem = .ExecuteReader()
-                    dritem.Read()
+                    If dritem.Read() Then
                     Order.Price = dritem("Price") - (dritem("Price") / 100) * Session("GroupDiscount") - ((dritem("Price") / 100) * dritem("Discount"))
                     If Not dritem("Weight") Is DBNull.Value Then
                         Order.Weight = dritem("Weight")
@@ -577,12 +581,18 @@ Partial Public Class MasterPage
                     Else
                         Order.ShippingPrice = 0
                     End If
+                    Else
+                        ' A product with no offer in the customer's offer list is not restored.
+                        List.Remove(Order)
+                    End If
                     dritem.Close()
                 Next
 
             End With
 
-            cn.Close()
+            Finally
+                cn.Close()
+            End Try
             Me.UpdateBasket()           'refresh datalist
             If Bskt.Rows.Count > 0 And List.Count > 0 Then
                 IT2 = True
@@ -809,7 +819,7 @@ Partial Public Class MasterPage
     ''' Event Handler for Subscribing button
     ''' </summary>
     Protected Sub ImageButton1_Click(ByVal sender As Object, ByVal e As System.Web.UI.ImageClickEventArgs)
-        Page.Response.Redirect("Subscribe.aspx?" & "EmailToSubscribe=" & txtEmail.Text)
+        Page.Response.Redirect("Subscribe.aspx?" & "EmailToSubscribe=" & Server.UrlEncode(txtEmail.Text))
     End Sub
 #End Region
 
