@@ -46,9 +46,9 @@ Partial Class admin
                 Response.Redirect("../admin/default.aspx")
             End If
         Else
-            Dim sqlConnection1 As SqlConnection
+            Dim sqlConnection1 As SqlConnection = Nothing
             Dim command As SqlCommand
-            Dim reader As SqlDataReader
+            Dim reader As SqlDataReader = Nothing
             Dim CookiePart As HttpCookie
 
 
@@ -101,6 +101,9 @@ Partial Class admin
 
             Catch ex As Exception
                 msgErr(ex.Message & " atInClick")
+            Finally
+                If reader IsNot Nothing Then reader.Close()
+                If sqlConnection1 IsNot Nothing Then sqlConnection1.Close()
             End Try
 
         End If
