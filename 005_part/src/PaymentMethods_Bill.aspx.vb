@@ -65,6 +65,9 @@ Public Partial Class Admin_PaymentMethods_Bill
                     myReader.Close()
                 End With
             Catch exc As Exception
+                lblError.Text = exc.Message
+                lblError.Visible = True
+                btnSave.Enabled = False
             Finally
                 myConnection.Close()
             End Try
@@ -109,6 +112,8 @@ Public Partial Class Admin_PaymentMethods_Bill
                 Next
             End With
         Catch exc As Exception
+            lblError.Text = exc.Message
+            lblError.Visible = True
         Finally
             myConnection.Close()
         End Try
