@@ -10,7 +10,7 @@ Partial Public Class TechDemos_Default
         ' passes.
         If txtPrice.Text = "" Or (Not IsNumeric(txtPrice.Text) OrElse CInt(txtPrice.Text) < 0) Then
             lblError.Visible = True
-            lblError.Text += "* Введите имя" & "<br/>"
+            lblError.Text = "* Введите имя" & "<br/>"
         End If
         aBackToCatalog.HRef = "~/Default.aspx"
     End Sub
