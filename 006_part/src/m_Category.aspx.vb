@@ -11,15 +11,7 @@ Public Class Admin_m_Category
         If Session("isDebug") = True Then
         Else
             If Session("IsAdmin") = "False" Then
-                If Not Request.Cookies(clsSettings.GetCookieCollectionName) Is Nothing Then
-                    Dim myCookies As HttpCookie = Request.Cookies(clsSettings.GetCookieCollectionName)
-                    If myCookies("cUserAdmin") = "1" Then Session("IsAdmin") = "True" Else Session("IsAdmin") = "False"
-                Else
-                    Session("IsAdmin") = "False"
-                End If
-                If Session("IsAdmin") = "False" Then
-                    Response.Redirect("../" & Session("ClientFolder") & "AccessDenied.aspx")
-                End If
+                Response.Redirect("../" & Session("ClientFolder") & "AccessDenied.aspx")
             End If
         End If
 
