@@ -32,6 +32,7 @@ Partial Public Class Bill2
         lblOrderID.Text = Session("OrderID")
         con = New SqlConnection(System.Configuration.ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
         con.Open()
+        Try
         com = New SqlCommand
         with com
             .Connection = con
@@ -85,10 +86,10 @@ Partial Public Class Bill2
                 ' Discount is a percentage of the item sum, and shipping is added after it.
                 ' Example: Sum 2000, discount 10, shipping 300 gives 20 × 90 + 300 = 2100.
                 totalPriceSold = (CDec(rs("Sum") / 100) * (100 - CDec(rs("OrderDiscount"))) + CDec(rs("ShippingCost")))
-                ' This extracts the VAT share already contained in the gross amount. Example: 1180
-                ' at rate 18 gives 1180 × 18 / 118 = 180. If no rate setting is read, the rate
-                ' stays 0 and VAT is 0.
-                totalPriceSoldNDS = ((totalPriceSold * ndsRate) / (100 + ndsRate))
+                ' When VAT is included, this extracts its share of the gross amount. Example: 1180
+                ' at rate 18 gives 1180 × 18 / 118 = 180. Otherwise it is charged on the amount:
+                ' 1000 × 18 / 100 = 180. If no rate setting is read, the rate stays 0 and VAT is 0.
+                totalPriceSoldNDS = If(ndsIncluded, (totalPriceSold * ndsRate) / (100 + ndsRate), totalPriceSold * ndsRate / 100)
             End While
             rs.Close()
 
@@ -113,11 +114,9 @@ Partial Public Class Bill2
 		Dim totalNumber As Integer = Convert.ToInt32(Math.Floor(totalToPay))
 
 		Dim rottnum As Integer = 0
-		' A zero amount skips the substring step, which would fail on a string shorter than two
-		' characters.
 		If (totalPriceSold <> 0) Then
-		    ' Kopecks are the last two characters of the rounded amount, so 1234.56 gives 56.
-		    rottnum = CInt(CStr(Math.Round(totalToPay,2)).Substring(CStr(Math.Round(totalToPay,2)).Length-2,2))
+		    ' Kopecks are the hundredths of the rounded amount, so 1234.56 gives 56.
+		    rottnum = CInt((Math.Round(totalToPay, 2) * 100) Mod 100)
 		Else
 		    rottnum = 0
 		End If
@@ -146,7 +145,7 @@ Partial Public Class Bill2
                 totalNumber = Convert.ToInt32(Math.Floor(CDec(totalPriceSoldNDS)))
 
 		If (totalPriceSoldNDS <> 0) Then
-		    rottnum = CInt(CStr(Math.Round(totalPriceSoldNDS,2)).Substring(CStr(Math.Round(totalPriceSoldNDS,2)).Length-2,2))
+		    rottnum = CInt((Math.Round(totalPriceSoldNDS, 2) * 100) Mod 100)
 		Else
 		    rottnum = 0
 		End If
@@ -167,6 +166,8 @@ Partial Public Class Bill2
             End While
             rs.Close()
         end with
-        con.Close()
+        Finally
+            con.Close()
+        End Try
     End Sub
 End Class
