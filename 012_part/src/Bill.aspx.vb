@@ -18,7 +18,7 @@ Partial Public Class Bill
         lblOrderID.Text = CType(Session("OrderID"), String)
         lblOrderID2.Text = CType(Session("OrderID"), String)
 
-        Dim sqlConnection1 As New SqlConnection(ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
+        Using sqlConnection1 As New SqlConnection(ConfigurationManager.ConnectionStrings("TallalinConnectionString").ConnectionString)
         sqlConnection1.Open()
         Dim command As New SqlCommand
         Dim reader As SqlDataReader
@@ -94,6 +94,7 @@ Partial Public Class Bill
             reader.Close()
         End With
         sqlConnection1.Close()
+        End Using
     End Sub
 
 End Class
