@@ -29,6 +29,8 @@ Public Class StorefrontCustomerTests
 
         site.Post(New Dictionary(Of String, String) From {{"txtAmount", "-2"}}, eventTarget:=site.Target("llbChangeAmount"))
         Assert.Equal("3", site.Label("lblItemsOrdered"))
+        site.Post(New Dictionary(Of String, String) From {{"txtAmount", "three"}}, eventTarget:=site.Target("llbChangeAmount"))
+        Assert.Equal("3", site.Label("lblItemsOrdered"))
 
         site.Post(New Dictionary(Of String, String) From {{"txtAmount", "3"}}, eventTarget:=site.Target("llbDeleteItem"))
         Assert.DoesNotContain("USB mouse", site.Html)
@@ -294,6 +296,12 @@ Public Class StorefrontCustomerTests
             ' Prices include VAT: the sum in words is the sum to pay.
             Assert.Contains("num2str('900', 'str')", site.Html)
             Assert.Equal("Demo Bank", site.Label("lblBank"))
+            ' Prices without VAT: VAT is charged on top and the words say the sum with it.
+            Db.Scalar("UPDATE [Settings].[PaymentModuleSettings] SET SettingValue = 'False' WHERE ModuleID = 16 AND SettingName = 'Prices include VAT'")
+            site.Get("Design1/Bill2.aspx")
+            Assert.Equal("162.00 rub.", site.Label("lblNDS"))
+            Assert.Equal("1,062.00 rub.", site.Label("lblTotalPriceToPay"))
+            Assert.Contains("num2str('1062', 'str')", site.Html)
 
             site.Get("Design1/Bill.aspx")
             Assert.Equal(CStr(orderID), site.Label("lblOrderID"))
@@ -301,6 +309,7 @@ Public Class StorefrontCustomerTests
             Assert.Equal("600.00 rub.", site.Label("lblsum"))
             Assert.Equal("044500001", site.Label("lblBIK"))
         Finally
+            Db.Scalar("UPDATE [Settings].[PaymentModuleSettings] SET SettingValue = 'True' WHERE ModuleID = 16 AND SettingName = 'Prices include VAT'")
             Db.DeleteOrder(orderID)
         End Try
     End Sub
@@ -351,6 +360,7 @@ Public Class StorefrontCustomerTests
         Dim mail = Db.Mails().Last(Function(m) m.Subject.StartsWith(subject))
         Assert.Contains("shop@localhost", mail.To)
         Assert.Contains("Where is my parcel?", mail.Body)
+        Assert.Contains("Anna &lt;anna@example.com&gt;", mail.Body)
     End Sub
 
     ' Product discussion and question (job 5)

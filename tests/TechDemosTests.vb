@@ -10,6 +10,8 @@ Public Class TechDemosTests
         Assert.Contains("Validation is faild", site.Html)
         site.Post(New Dictionary(Of String, String) From {{"txtPrice", "1234"}}, "Button1")
         Assert.Contains("1,234.00", site.Html)
+        site.Post(New Dictionary(Of String, String) From {{"txtPrice", "1.5"}}, "Button1")
+        Assert.Contains("1.50", site.Html)
         Assert.DoesNotContain("Validation is faild", site.Html)
     End Sub
 
