@@ -718,13 +718,7 @@ Public Class Admin_ViewCustomer
                 Try
                     ' The customer ID and the typed order number are sent as parameters, which
                     ' DtDataBind_ByID adds before filling.
-                    Dim s As String = "SELECT [Order].[Order].OrderID, [Order].[Order].OrderDiscount, [Order].OrderStatus.StatusName, [Order].[Order].Sum, " + _
-                   "[Order].[Order].OrderDate, [Order].[Order].CurrencyCode, " + _
-                   "[Order].[Order].CurrencyValue, [Order].[Order].ShippingMethod, [Order].[Order].PaymentType, Customers.Customer.ID, " + _
-                   "Customers.Customer.FirstName, Customers.Customer.LastName, Customers.Customer.ID2, [Order].[Order].CustomerID " + _
-                   "FROM  [Order].[Order] INNER JOIN  [Order].OrderStatus ON [Order].[Order].OrderStatusID = [Order].OrderStatus.OrderStatusID " + _
-                   "INNER JOIN Customers.Customer ON [Order].[Order].CustomerID = Customers.Customer.ID " + _
-                   "WHERE [Order].[Order].CustomerID = @CustomerID AND [Order].[Order].OrderID = @OrderID"
+                    Dim s As String = "EXEC [Order].[sp_GetCustomerOrderHistory] @CustomerID = @CustomerID, @OrderID = @OrderID"
 
                     Return s
                 Catch exc As Exception
