@@ -26,6 +26,7 @@ Public Class AdminCoreTests
         Assert.Equal("Demo Shop", site.Label("lblShopName"))
         Assert.Contains("images/logo_grey.gif", site.Html)
         Assert.DoesNotContain("Режим отладки", site.Html)
+        Assert.DoesNotContain(CStr(Db.Scalar("SELECT Password FROM [Customers].[Customer] WHERE Login = 'admin'")), site.Cookie("ShopCustomer"))
     End Sub
 
     <Fact>

@@ -6,11 +6,12 @@ Imports System.Text.RegularExpressions
 Public Class Site
     Public Const Root As String = "http://127.0.0.1:8080/"
     Private ReadOnly client As HttpClient
+    Private ReadOnly jar As New CookieContainer()
     Public Property Html As String = ""
     Public Property Url As Uri
 
     Public Sub New()
-        client = New HttpClient(New HttpClientHandler With {.CookieContainer = New CookieContainer(), .AllowAutoRedirect = True}) With {.BaseAddress = New Uri(Root)}
+        client = New HttpClient(New HttpClientHandler With {.CookieContainer = jar, .AllowAutoRedirect = True}) With {.BaseAddress = New Uri(Root)}
     End Sub
 
     Public Function [Get](path As String) As String
@@ -72,6 +73,11 @@ Public Class Site
     Public Function Field(id As String) As String
         Dim m = Regex.Match(Html, "name=""([^""]*\$" & Regex.Escape(id) & "|" & Regex.Escape(id) & ")""")
         Return If(m.Success, m.Groups(1).Value, id)
+    End Function
+
+    ''' <summary>The named cookie that the site set, as a Cookie header part.</summary>
+    Public Function Cookie(name As String) As String
+        Return jar.GetCookies(New Uri(Root))(name).ToString()
     End Function
 
     ''' <summary>The text, without tags, of the element whose ID ends with the given control ID.</summary>

@@ -107,10 +107,12 @@ Public Class StorefrontCustomerTests
         SignIn(site, login, "secret1")
         Assert.Contains("Hello Tester Anna", site.Label("lblHelloUser"))
 
-        ' The remember-me cookie (login and password hash) signs a new visitor in on his first page.
+        ' The remember-me cookie signs a new visitor in on his first page; it does not hold the password hash.
         Dim hash = CStr(Db.Scalar("SELECT Password FROM [Customers].[Customer] WHERE Login = @p0", login))
+        Dim remembered = site.Cookie("ShopCustomer")
+        Assert.DoesNotContain(hash, remembered)
         Using client As New Net.Http.HttpClient()
-            client.DefaultRequestHeaders.Add("Cookie", "ShopCustomer=cUserName=" & login & "&cUserPWD=" & hash & "&cUserAdmin=0")
+            client.DefaultRequestHeaders.Add("Cookie", remembered)
             Assert.Contains("Hello Tester Anna", client.GetStringAsync(Site.Root & "Design1/Feedback.aspx").Result)
         End Using
 

@@ -295,7 +295,7 @@ Partial Public Class MasterPage
 
                     ck = New HttpCookie(m_CookieCollectionName)
                     ck.Values.Add("cUserName", txtLogin.Text)
-                    ck.Values.Add("cUserPWD", Secure.GetPasswordHash(txtPassword.Text))
+                    ck.Values.Add("cUserPWD", FormsAuthentication.Encrypt(New FormsAuthenticationTicket(1, txtLogin.Text, Date.Now, Date.Now.AddDays(7), True, Secure.GetPasswordHash(txtPassword.Text))))
                     If Session("Customer") IsNot Nothing Then
                         If CType(Session("Customer"), Customer.CustomerRow).Login = "admin" Then
                             ck.Values.Add("cUserAdmin", "1")
@@ -372,8 +372,14 @@ Partial Public Class MasterPage
             Dim ck As HttpCookie
             ck = Request.Cookies(m_CookieCollectionName)
 
-            If Session("Customer") Is Nothing Then
-                AuthorizeTheUser(ck("cUserName"), ck("cUserPWD"), True, True)
+            ' The password hash travels only inside the encrypted, expiring ticket.
+            Dim ticket As FormsAuthenticationTicket = Nothing
+            Try
+                ticket = FormsAuthentication.Decrypt(ck("cUserPWD"))
+            Catch ex As Exception
+            End Try
+            If Session("Customer") Is Nothing AndAlso ticket IsNot Nothing AndAlso Not ticket.Expired AndAlso ticket.Name = ck("cUserName") Then
+                AuthorizeTheUser(ticket.Name, ticket.UserData, True, True)
             End If
 
         End If

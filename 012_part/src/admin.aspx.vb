@@ -80,7 +80,7 @@ Partial Class admin
                     Try
                         CookiePart = New System.Web.HttpCookie(clsSettings.GetCookieCollectionName())
                         CookiePart.Values.Add("cUserName", "admin")
-                        CookiePart.Values.Add("cUserPWD", Secure.GetPasswordHash(txtPassword.Text))
+                        CookiePart.Values.Add("cUserPWD", FormsAuthentication.Encrypt(New FormsAuthenticationTicket(1, "admin", DateTime.Now, DateTime.Now.AddDays(7), True, Secure.GetPasswordHash(txtPassword.Text))))
                         CookiePart.Values.Add("cUserAdmin", "1")
                         CookiePart.Expires = DateTime.Now.AddDays(7)
                         Response.Cookies.Add(CookiePart)
