@@ -134,8 +134,9 @@ Public Class StorefrontCustomerTests
         Assert.Equal("Maria", CStr(Db.Scalar("SELECT FirstName FROM [Customers].[Customer] WHERE Login = @p0", login)))
         Assert.Contains("Hello Tester Maria", site.Label("lblHelloUser"))
 
-        AddContact(site)
+        AddContact(site, "Anna <Tester>")
         Assert.Contains("Lenina 1", site.Html)
+        Assert.Contains("Anna &lt;Tester&gt;", site.Html)
         Assert.Equal(CStr(Db.Scalar("SELECT ID FROM [Customers].[CustomerContact] WHERE CustomerID = @p0", CustomerID(login))),
                      CStr(Db.Scalar("SELECT BaseContact FROM [Customers].[Customer] WHERE Login = @p0", login)))
 
@@ -180,7 +181,7 @@ Public Class StorefrontCustomerTests
     Public Sub CheckoutStoresOrderWithShippingAndDiscountMailsItAndEmptiesBasket()
         Dim site As New Site()
         Dim login = Register(site)
-        AddContact(site)
+        AddContact(site, "Anna <Tester>")
         AddToBasket(site, Laptop, "2")
         site.Get("Design1/OrderConfirmation.aspx")
         site.Post(New Dictionary(Of String, String), "btnNextToShippingMethod")
@@ -206,6 +207,7 @@ Public Class StorefrontCustomerTests
             Assert.Contains("-2,700.00 rub. (3", site.Label("lblOrderDiscount"))
             Assert.Equal("+210.00 rub.", site.Label("lblShippingPrice"))
             Assert.Equal("87,510.00 rub.", site.Label("lblTotalPrice"))
+            Assert.Equal("Anna <Tester>", site.Label("lblShippingName"))
         Finally
             Db.DeleteOrder(orderID)
         End Try
@@ -429,10 +431,10 @@ Public Class StorefrontCustomerTests
         site.Post(New Dictionary(Of String, String) From {{"txtAmount", amount}, {button & ".x", "1"}, {button & ".y", "1"}})
     End Sub
 
-    Private Shared Sub AddContact(site As Site)
+    Private Shared Sub AddContact(site As Site, Optional name As String = "Anna Tester")
         site.Get("Design1/MyAccount.aspx?View=addressbook")
         site.Post(New Dictionary(Of String, String), "btnAddNewContact")
-        site.Post(New Dictionary(Of String, String) From {{"txtContactName", "Anna Tester"}, {"cboCountry", "Russia"}, {"txtContactCity", "Moscow"},
+        site.Post(New Dictionary(Of String, String) From {{"txtContactName", name}, {"cboCountry", "Russia"}, {"txtContactCity", "Moscow"},
             {"txtContactAddress", "Lenina 1"}, {"txtContactPhone", "123-45-67"}, {"txtContactEmail", "anna@example.com"}}, "btnAddChangeContact")
     End Sub
 

@@ -90,21 +90,21 @@ Partial Class MyAccount
         Dim lstItm As ListItem
         For Each cc As CustomerContact.CustomerContactRow In DirectCast(Session("CustomerContacts"), System.Collections.IEnumerable)
             lstItm = New ListItem()
-            lstItm.Text = Resources.Resource.Client_MyAccount_ContactPerson & cc.Name
+            lstItm.Text = Resources.Resource.Client_MyAccount_ContactPerson & HttpUtility.HtmlEncode(cc.Name)
             If cc.ID = DirectCast(Session("Customer"), Customer.CustomerRow).BaseContact Then
                 lstItm.Text &= Resources.Resource.Client_MyAccount_Default2
                 lstItm.Selected = True
             End If
             lstItm.Text &= "<br />"
-            lstItm.Text &= "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>" & Resources.Resource.Client_MyAccount_Country & "</b>&nbsp;" & cc.Country & "<br />"
-            lstItm.Text &= "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>" & Resources.Resource.Client_MyAccount_City & "</b>&nbsp;" & cc.City & "<br />"
-            If cc.Zone.Trim <> "" Then lstItm.Text &= "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>" & Resources.Resource.Client_MyAccount_Region & "</b>&nbsp;" & cc.Zone & "<br />"
-            If cc.Zip.Trim <> "" Then lstItm.Text &= "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>" & Resources.Resource.Client_MyAccount_Postcode & "</b>&nbsp;" & cc.Zip & "<br />"
-            lstItm.Text &= "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>" & Resources.Resource.Client_MyAccount_Address & "</b>&nbsp;" & cc.Address & "<br />"
-            lstItm.Text &= "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>" & Resources.Resource.Client_MyAccount_Phone & "</b>&nbsp;" & cc.Phone & "<br />"
-            If cc.Fax.Trim <> "" Then lstItm.Text &= "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>" & Resources.Resource.Client_MyAccount_Fax & "</b>&nbsp;" & cc.Fax & "<br />"
-            lstItm.Text &= "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>E-mail:</b>&nbsp;" & cc.Email & "<br />"
-            If cc.ICQ.Trim <> "" Then lstItm.Text &= "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>" & "ICQ:" & "</b>&nbsp;" & cc.ICQ
+            lstItm.Text &= "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>" & Resources.Resource.Client_MyAccount_Country & "</b>&nbsp;" & HttpUtility.HtmlEncode(cc.Country) & "<br />"
+            lstItm.Text &= "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>" & Resources.Resource.Client_MyAccount_City & "</b>&nbsp;" & HttpUtility.HtmlEncode(cc.City) & "<br />"
+            If cc.Zone.Trim <> "" Then lstItm.Text &= "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>" & Resources.Resource.Client_MyAccount_Region & "</b>&nbsp;" & HttpUtility.HtmlEncode(cc.Zone) & "<br />"
+            If cc.Zip.Trim <> "" Then lstItm.Text &= "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>" & Resources.Resource.Client_MyAccount_Postcode & "</b>&nbsp;" & HttpUtility.HtmlEncode(cc.Zip) & "<br />"
+            lstItm.Text &= "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>" & Resources.Resource.Client_MyAccount_Address & "</b>&nbsp;" & HttpUtility.HtmlEncode(cc.Address) & "<br />"
+            lstItm.Text &= "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>" & Resources.Resource.Client_MyAccount_Phone & "</b>&nbsp;" & HttpUtility.HtmlEncode(cc.Phone) & "<br />"
+            If cc.Fax.Trim <> "" Then lstItm.Text &= "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>" & Resources.Resource.Client_MyAccount_Fax & "</b>&nbsp;" & HttpUtility.HtmlEncode(cc.Fax) & "<br />"
+            lstItm.Text &= "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>E-mail:</b>&nbsp;" & HttpUtility.HtmlEncode(cc.Email) & "<br />"
+            If cc.ICQ.Trim <> "" Then lstItm.Text &= "&nbsp;&nbsp;&nbsp;&nbsp;&nbsp;<b>" & "ICQ:" & "</b>&nbsp;" & HttpUtility.HtmlEncode(cc.ICQ)
 
             lstItm.Value = cc.ID
             CustomerContacts.Items.Add(lstItm)
@@ -411,10 +411,10 @@ Partial Class MyAccount
                     .ICQ = "-"
                 End With
 
-                lblShippingName.Text = (sdr("ShippingName"))
+                lblShippingName.Text = HttpUtility.HtmlEncode(sdr("ShippingName"))
                 lblShippingInfo.Text = StringProcessing.ConvertToLinedAddress(cc)
 
-                lblBillingName.Text = (sdr("BillingName"))
+                lblBillingName.Text = HttpUtility.HtmlEncode(sdr("BillingName"))
                 lblBillingInfo.Text = StringProcessing.ConvertToLinedAddress(bc)
 
                 lblShippingMethod.Text = sdr("ShippingMethod")

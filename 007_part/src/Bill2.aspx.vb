@@ -113,7 +113,7 @@ Partial Class Bill2
             While reader.Read
                 'инфа о заказчике
                 lblDateTime.Text = reader("OrderDate")
-                lblbayeraddress.Text = reader("BillingAddress")
+                lblbayeraddress.Text = Server.HtmlEncode(reader("BillingAddress"))
                 ' Discount is a percentage of Sum, and shipping is added after it. Sum 1000,
                 ' discount 10, shipping 50 gives 1000 / 100 * 90 + 50 = 950.
                 totalpricewithout = (CDec(reader("Sum") / 100) * (100 - CDec(reader("OrderDiscount")))) + CDec(reader("ShippingCost"))

@@ -68,12 +68,12 @@ Partial Public Class Bill
             .Parameters.AddWithValue("@OrderID", Session("OrderID"))
             reader = .ExecuteReader()
             While reader.Read()
-                lblCustomer.Text = reader.Item("BillingName") & "<br />"
-                lblCustomer.Text &= reader.Item("BillingCountry") & ", " & reader.Item("BillingZone") & ", " & reader.Item("BillingCity")
+                lblCustomer.Text = Server.HtmlEncode(Convert.ToString(reader.Item("BillingName"))) & "<br />"
+                lblCustomer.Text &= Server.HtmlEncode(Convert.ToString(reader.Item("BillingCountry"))) & ", " & Server.HtmlEncode(Convert.ToString(reader.Item("BillingZone"))) & ", " & Server.HtmlEncode(Convert.ToString(reader.Item("BillingCity")))
                 If reader.Item("BillingZip").GetType().Name <> "DBNull" Then
-                    lblCustomer.Text &= ", " & reader.Item("BillingZip")
+                    lblCustomer.Text &= ", " & Server.HtmlEncode(Convert.ToString(reader.Item("BillingZip")))
                 End If
-                lblCustomer.Text &= ", " & reader.Item("BillingAddress")
+                lblCustomer.Text &= ", " & Server.HtmlEncode(Convert.ToString(reader.Item("BillingAddress")))
                 lblCustomer2.Text = lblCustomer.Text
 
                 orderSum = (CDec(reader.Item("Sum")) * CDec(reader.Item("CurrencyValue"))) - (CDec(reader.Item("Sum")) / 100) * CDec(reader.Item("OrderDiscount"))
