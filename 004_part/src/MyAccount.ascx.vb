@@ -155,6 +155,7 @@ Partial Class MyAccount
             Master.UpdateLoginPanelUserName()
 
         Catch ex As Exception
+            msgErr(ex.Message & " at btnChangeCommonInfo_Click")
         End Try
     End Sub
 
