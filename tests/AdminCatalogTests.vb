@@ -136,9 +136,11 @@ Public Class AdminCatalogTests
                 Assert.Equal((size.Item2, size.Item3), (png(18) * 256 + png(19), png(22) * 256 + png(23)))
             Next
         End Using
-        ' The admin's product page shows it with its middle picture.
+        ' The admin's product page shows it with its middle picture, and links its category's sub-categories.
+        Dim shades = AddCategory(site, "Shades " & t, category)
         site.Get("admin/Details.aspx?ProductID=" & product)
         Assert.Contains("Floor lamp " & t, site.Html)
+        Assert.Contains("catalog.aspx?CategoryID=" & shades & "'>Shades " & t & " (0)", site.Html)
         Assert.Contains("products_pictures/" & photo & "_middle.jpg", site.Html)
         ' Enable it again, then delete it: the row, its price and its picture files go.
         site.Get("admin/m_Product.aspx?ProductID=" & product & "&cmd=show_main")

@@ -391,8 +391,9 @@ Public Class AdminDetails
                 Dim nCount, nRow As Integer
                 While dbres.Read()
                     bDisplayCat = True
+                    nProducts = dbres("Products_Count")
 
-                    If bDisplayCat = False Then
+                    If bDisplayCat Then
                         nRow = nRow + 1
                         Dim lblNext As New Label
                         If nRow = 1 Then
