@@ -372,14 +372,16 @@ Partial Public Class MasterPage
             Dim ck As HttpCookie
             ck = Request.Cookies(m_CookieCollectionName)
 
-            ' The password hash travels only inside the encrypted, expiring ticket.
-            Dim ticket As FormsAuthenticationTicket = Nothing
-            Try
-                ticket = FormsAuthentication.Decrypt(ck("cUserPWD"))
-            Catch ex As Exception
-            End Try
-            If Session("Customer") Is Nothing AndAlso ticket IsNot Nothing AndAlso Not ticket.Expired AndAlso ticket.Name = ck("cUserName") Then
-                AuthorizeTheUser(ticket.Name, ticket.UserData, True, True)
+            If Session("Customer") Is Nothing Then
+                ' The password hash travels only inside the encrypted, expiring ticket.
+                Dim ticket As FormsAuthenticationTicket = Nothing
+                Try
+                    ticket = FormsAuthentication.Decrypt(ck("cUserPWD"))
+                Catch ex As Exception
+                End Try
+                If ticket IsNot Nothing AndAlso Not ticket.Expired AndAlso ticket.Name = ck("cUserName") Then
+                    AuthorizeTheUser(ticket.Name, ticket.UserData, True, True)
+                End If
             End If
 
         End If
